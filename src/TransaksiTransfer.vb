@@ -1,0 +1,45 @@
+Imports agsXMPP
+Imports agsXMPP.protocol.client
+
+Public Class TransaksiTransfer
+
+    Private WithEvents FEP_ As FEP = FEP
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        ' Only the length is checked. With MaxLength 13, this accepts 11 to 13 characters, whether
+        ' they are digits or not.
+        If tbNoTujuan.Text.Length < 11 Then
+            MsgBox("Nomor tujuan transfer belum benar.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        If Not IsNumeric(tbJumlah.Text) Then
+            MsgBox("Jumlah transfer belum benar.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        ' IsNumeric already passed, so this only rejects zero and negative amounts.
+        If Val(tbJumlah.Text) <= 0 Then
+            MsgBox("Jumlah transfer belum benar.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        If MsgBox("Anda akan melakukan transfer deposit senilai " + tbJumlah.Text + " untuk nomor tujuan " + tbNoTujuan.Text + ". Lanjutkan?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Konfirmasi") = MsgBoxResult.Yes Then
+            ' When this setting is off, nothing is sent, yet the dialog still returns OK.
+            If My.Settings.KoneksiXMPP Then
+                ' The request is dot-separated: FEP.counter.amount.number.PIN.
+                FEP_.XMPP_.Send(New Message(FEP_.Center, "FEP." & cbCounter.SelectedItem.ToString & "." & tbJumlah.Text & "." & tbNoTujuan.Text & "." & PINTrx))
+            End If
+        Else
+            MsgBox("TRANSAKSI DIBATALKAN", MsgBoxStyle.Information, "Informasi")
+            Exit Sub
+        End If
+
+        DialogResult = Windows.Forms.DialogResult.OK
+
+        tbNoTujuan.Text = ""
+        tbJumlah.Text = "0"
+
+        tbNoTujuan.Focus()
+    End Sub
+End Class
