@@ -4,12 +4,8 @@ Partial Public Class FEP
     Public Delegate Sub AddPaymentListItemEventHandler(ByVal Frm As FEP, ByVal ListviewItem As ListViewItem)
     Public Delegate Sub AddTransactionListItemEventHandler(ByVal Frm As FEP, ByVal listviewItem As ListViewItem, ByVal insertion As Boolean)
     Public Delegate Sub AddTransferListItemEventHandler(ByVal Frm As FEP, ByVal listviewItem As ListViewItem)
-    Public Delegate Sub AddTrxListviewItemCallBack(ByVal lvItem As ListViewItem)
-    Public Delegate Sub InsertTrxListviewItemCallBack(ByVal lvItem As ListViewItem)
-    Public Delegate Sub PrintStrukPPOBCallBack(ByVal notrx As String)
     Public Delegate Sub RefreshGridTransaksiCallBack()
     Public Delegate Sub SetConnStateLabelColorCallback(ByVal state As String)
-    Public Delegate Sub SetSaldoCallBack(ByVal Saldo As Double)
     Public Delegate Sub ShowTransferGridFormCallBack()
     Public Delegate Sub ShowTrxGridFormCallBack()
     Public Delegate Sub StatusBarClientOfflineCallBack()
@@ -22,8 +18,8 @@ Partial Public Class FEP
     Public Delegate Sub UpdateProdukVoucherGameEventHandler(ByVal Frm As FEP)
 
     Private Sub PembayaranToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PembayaranToolStripMenuItem.Click
-        ' Index 2 must exist in the combo's items, or this assignment throws.
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
+        ' Index 3 must exist in the combo's items, or this assignment throws.
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 3
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()

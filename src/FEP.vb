@@ -75,17 +75,17 @@ Partial Public Class FEP
     ''' 15:30 it runs from 00:00 today to 00:00 tomorrow. The value is fixed when the form is
     ''' created and does not move past midnight.
     ''' </summary>
-    Private _BatasBawahTanggalGridTransaksi As Date = DateSerial(Now.Year, Now.Month, Now.Day)
+    Public Property BatasBawahTanggalGridTransaksi As Date = DateSerial(Now.Year, Now.Month, Now.Day)
 
-    Private _BatasAtasTanggalGridTransaksi As Date = DateSerial(Now.Year, Now.Month, Now.Day).AddHours(24)
+    Public Property BatasAtasTanggalGridTransaksi As Date = DateSerial(Now.Year, Now.Month, Now.Day).AddHours(24)
 
     ''' <summary>
     ''' The transfer grid uses its own range with the same one-day span, so each grid can be shifted
     ''' on its own.
     ''' </summary>
-    Private _BatasBawahTanggalGridTransfer As Date = DateSerial(Now.Year, Now.Month, Now.Day)
+    Public Property BatasBawahTanggalGridTransfer As Date = DateSerial(Now.Year, Now.Month, Now.Day)
 
-    Private _BatasAtasTanggalGridTransfer As Date = DateSerial(Now.Year, Now.Month, Now.Day).AddHours(24)
+    Public Property BatasAtasTanggalGridTransfer As Date = DateSerial(Now.Year, Now.Month, Now.Day).AddHours(24)
 
     ''' <summary>
     ''' This is created with the form, so its WithEvents handlers are live before any connection is

@@ -3,10 +3,6 @@ Partial Public Class FEP
 
 #Region "Property"
     Public WithEvents XMPP_ As agsXMPP.XmppClientConnection
-    Public Property BatasBawahTanggalGridTransaksi As Date
-    Public Property BatasAtasTanggalGridTransaksi As Date
-    Public Property BatasBawahTanggalGridTransfer As Date
-    Public Property BatasAtasTanggalGridTransfer As Date
 
     Private Sub Me_FormTrxBolehMuncul(ymsg As YMSG2) Handles YMSG_.FormTrxBolehMuncul
         ShowTrxGridForm()
