@@ -27,9 +27,9 @@ Partial Public Class FEP
         ' 25. The named fields after it may come in any order.
         Dim TampungPesanYMSG() As String
         Dim FEPTagSMSYMSG As String
-        ' Or evaluates both sides. Only replies from a server ID or from Center.Bare get past this
-        ' point.
-        If FPEMod.ServerYMID.Contains(Pengirim) Or Pengirim = Center.Bare Then
+        ' OrElse skips Center.Bare for a server ID, so a YMSG session, where Center is Nothing,
+        ' gets through. Only replies from a server ID or from Center.Bare get past this point.
+        If FPEMod.ServerYMID.Contains(Pengirim) OrElse Pengirim = Center.Bare Then
             ' InStr returns 0 when Chr(1) followed by "FEP" appears nowhere, so plain chat text
             ' stops here.
             If InStr(Pesan, Chr(1) + "FEP") <> 0 Then

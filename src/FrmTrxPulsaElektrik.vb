@@ -810,9 +810,13 @@ Public Class FrmTrxPulsaElektrik
                         ' is taken from the first column (Kode Bayar).
                         For i As Integer = 0 To lvPayment.Items.Count - 1
                             s = "FEP.BYR." + lvPayment.Items(i).Text + "." + PINTrx
-                            ' Payments go out over FEP.XMPP_ only, whatever
-                            ' My.Settings.KoneksiXMPP says.
-                            DirectCast(FEP.XMPP_, XmppConnection).Send(New agsXMPP.protocol.client.Message(FEP.Center, s))
+                            ' Payments go out over the connection that My.Settings.KoneksiXMPP
+                            ' picks, as every other request does.
+                            If My.Settings.KoneksiXMPP Then
+                                DirectCast(FEP.XMPP_, XmppConnection).Send(New agsXMPP.protocol.client.Message(FEP.Center, s))
+                            Else
+                                FEP.YMSG_.SendYahooMessage(FEP.YMSG_.YmsgID, ServerYMID(0), "Server", "Pembayaran", s)
+                            End If
                         Next
                         ' The queue is emptied only after every row has been handed to Send.
                         lvPayment.Items.Clear()

@@ -25,10 +25,12 @@ Public Class TransaksiTransfer
         End If
 
         If MsgBox("Anda akan melakukan transfer deposit senilai " + tbJumlah.Text + " untuk nomor tujuan " + tbNoTujuan.Text + ". Lanjutkan?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Konfirmasi") = MsgBoxResult.Yes Then
-            ' When this setting is off, nothing is sent, yet the dialog still returns OK.
+            ' The setting picks the connection, XMPP or the Yahoo messenger one.
             If My.Settings.KoneksiXMPP Then
                 ' The request is dot-separated: FEP.counter.amount.number.PIN.
                 FEP_.XMPP_.Send(New Message(FEP_.Center, "FEP." & cbCounter.SelectedItem.ToString & "." & tbJumlah.Text & "." & tbNoTujuan.Text & "." & PINTrx))
+            Else
+                FEP_.YMSG_.SendYahooMessage(FEP_.YMSG_.YmsgID, ServerYMID(0), "Server", "Transfer Deposit", "FEP." & cbCounter.SelectedItem.ToString & "." & tbJumlah.Text & "." & tbNoTujuan.Text & "." & PINTrx)
             End If
         Else
             MsgBox("TRANSAKSI DIBATALKAN", MsgBoxStyle.Information, "Informasi")
