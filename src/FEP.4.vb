@@ -75,7 +75,6 @@ Partial Public Class FEP
             Invoke(d, New Object() {})
         Else
             FrmTrxPulsaElektrik.MdiParent = Me
-            FrmTrxPulsaElektrik.Dock = DockStyle.Fill
             FrmTrxPulsaElektrik.Show()
             FrmTrxPulsaElektrik.BringToFront()
         End If
@@ -397,7 +396,7 @@ Partial Public Class FEP
 
      Private Sub PulsaElektrikToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PulsaElektrikToolStripMenuItem.Click
         ' The index selects an entry in cbJenisProduk by position, so it must follow the order of
-        ' that combo's items. The three menu handlers use 0, 1 and 3.
+        ' that combo's items: 0 Pulsa Elektrik, 2 Token PLN, 3 Pembayaran Online, 4 Voucher Game.
         FrmHargaJualFee.cbJenisProduk.SelectedIndex = 0
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Show()
@@ -443,14 +442,14 @@ Partial Public Class FEP
     End Sub
 
      Private Sub PLNPrabayarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PLNPrabayarToolStripMenuItem.Click
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 1
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
     End Sub
 
      Private Sub VoucherGameOnlineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VoucherGameOnlineToolStripMenuItem.Click
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 3
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 4
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
