@@ -149,7 +149,6 @@ Partial Class FEP
         '
         'YahooMessangerToolStripMenuItem
         '
-        Me.YahooMessangerToolStripMenuItem.Enabled = False
         Me.YahooMessangerToolStripMenuItem.Name = "YahooMessangerToolStripMenuItem"
         Me.YahooMessangerToolStripMenuItem.Size = New System.Drawing.Size(171, 22)
         Me.YahooMessangerToolStripMenuItem.Text = "Yahoo! Messanger"
