@@ -209,6 +209,7 @@ Partial Public Class FEP
                             ItemTrx.SubItems.Add("-")
                         ElseIf KodeProdukTerdaftarDalamProdukTokenListrik(KodeProduk) Then
                             Dim TokenVSN As String = Split(VSN, " KWH:")(0)
+                            ItemTrx.SubItems.Add(TokenVSN)
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")

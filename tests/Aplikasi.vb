@@ -10,6 +10,8 @@ Imports LanneMex
 ''' </summary>
 Public Class Aplikasi
     Public Shared FEP As FEP
+    ' An exception that escaped a handler on the program's thread; the next wait reports it.
+    Public Shared Galat As Exception
 
     Public Sub New()
         Dim pengaturan As LanneMex.My.MySettings = LanneMex.My.MySettings.Default
@@ -21,6 +23,7 @@ Public Class Aplikasi
         pengaturan.namaoutlet = "Outlet Satu"
         pengaturan.pintrx = "1234"
         pengaturan.Save()
+        AddHandler Application.ThreadException, Sub(s, e) Galat = e.Exception
         Dim utas As New Thread(Sub() LanneMex.My.MyProject.Application.Run(New String() {}))
         utas.SetApartmentState(ApartmentState.STA)
         utas.IsBackground = True
@@ -67,6 +70,11 @@ Friend Module Bantu
     Public Sub Tunggu(ByVal syarat As Func(Of Boolean), ByVal apa As String, Optional ByVal detik As Integer = 20)
         Dim batas As DateTime = Now.AddSeconds(detik)
         Do Until Ui(syarat)
+            If Aplikasi.Galat IsNot Nothing Then
+                Dim galat As Exception = Aplikasi.Galat
+                Aplikasi.Galat = Nothing
+                Throw New InvalidOperationException("the program failed", galat)
+            End If
             If Now > batas Then Throw New TimeoutException("waited in vain for " & apa)
             Thread.Sleep(100)
         Loop

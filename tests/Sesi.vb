@@ -19,3 +19,28 @@ Friend Module Sesi
         Tunggu(Function() Aplikasi.FEP.tsClientState.Text = "Online" AndAlso Forms.ListrikPrabayar.cbProduk.Items.Count = 6, "an XMPP session")
     End Sub
 End Module
+
+Friend Module Baris
+    Private Urutan As Integer = 0
+
+    ''' <summary>
+    ''' A phone number no test has used in this run, so the center's same-sale-today rule does
+    ''' not refuse it.
+    ''' </summary>
+    Public Function NomorBaru() As String
+        Urutan += 1
+        Return "0813" & Now.ToString("HHmmss") & Urutan.ToString("00")
+    End Function
+
+    Public Function Transaksi(ByVal nomor As String) As ListViewItem
+        Return Ui(Function() Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.SubItems.Count > 5 AndAlso i.SubItems(4).Text = nomor))
+    End Function
+
+    Public Function Kolom(ByVal item As ListViewItem) As String()
+        Return Ui(Function() item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray())
+    End Function
+
+    Public Sub PilihProduk(ByVal cb As ComboBox, ByVal kode As String)
+        cb.SelectedItem = cb.Items.Cast(Of Object)().First(Function(x) CStr(x).Contains("(" & kode & ")"))
+    End Sub
+End Module
