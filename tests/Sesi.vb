@@ -43,4 +43,15 @@ Friend Module Baris
     Public Sub PilihProduk(ByVal cb As ComboBox, ByVal kode As String)
         cb.SelectedItem = cb.Items.Cast(Of Object)().First(Function(x) CStr(x).Contains("(" & kode & ")"))
     End Sub
+
+    ' Fills a purchase form, presses its OK and answers the confirmation with Yes.
+    Public Function Beli(ByVal form As Func(Of Form), ByVal kode As String, ByVal nomor As String) As String
+        Klik(Sub()
+                 Dim f As Form = form()
+                 f.Controls.Find("tbNoPelanggan", True).OfType(Of TextBox)().First().Text = nomor
+                 PilihProduk(f.Controls.Find("cbProduk", True).OfType(Of ComboBox)().First(), kode)
+                 f.Controls.Find("OK_Button", True).OfType(Of Button)().First().PerformClick()
+             End Sub)
+        Return Jawab("Yes")
+    End Function
 End Module

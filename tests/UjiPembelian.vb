@@ -1,16 +1,5 @@
 <Collection("Aplikasi")>
 Public Class UjiPembelian
-    ' Fills a purchase form, presses its OK and answers the confirmation with Yes.
-    Private Function Beli(ByVal form As Func(Of Form), ByVal kode As String, ByVal nomor As String) As String
-        Klik(Sub()
-                 Dim f As Form = form()
-                 f.Controls.Find("tbNoPelanggan", True).OfType(Of TextBox)().First().Text = nomor
-                 PilihProduk(f.Controls.Find("cbProduk", True).OfType(Of ComboBox)().First(), kode)
-                 f.Controls.Find("OK_Button", True).OfType(Of Button)().First().PerformClick()
-             End Sub)
-        Return Jawab("Yes")
-    End Function
-
     <Fact>
     Public Sub PulsaElektrik_OK_MengirimPerintahDanBalasanMenambahBaris()
         PastikanXMPP()
