@@ -108,7 +108,7 @@ Partial Class Kertas_Formulir
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cbKertasStruk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbKertasStruk.FormattingEnabled = True
-        Me.cbKertasStruk.Items.AddRange(New Object() {"A4 dibagi 2", "A4 dibagi 3", "A4 dibagi 4", "Thermal 58mm"})
+        Me.cbKertasStruk.Items.AddRange(New Object() {"A4 dibagi 4", "A4 dibagi 3", "A4 dibagi 2", "Thermal 58mm"})
         Me.cbKertasStruk.Location = New System.Drawing.Point(157, 3)
         Me.cbKertasStruk.Name = "cbKertasStruk"
         Me.cbKertasStruk.Size = New System.Drawing.Size(189, 21)
