@@ -351,9 +351,14 @@ Partial Public Class FEP
 
      Public Sub SendRequestForInfoProduk()
         ' The body is the command prefix plus PINTrx, for example "FEP.INFOPRODUK.1234" for a PIN
-        ' of 1234, and it goes only to the first server ID. Keep it identical to the message in
+        ' of 1234. It goes over the connection in use, as the login's own request does; over YMSG
+        ' only to the first server ID. Keep it identical to the message in
         ' Me_NeedToRequestInfoProduk.
-        YMSG_.SendYahooMessage(YMSG_.YmsgID, ServerYMID(0), "Server", "Get Info Produk", "FEP.INFOPRODUK." & PINTrx)
+        If My.Settings.KoneksiXMPP Then
+            If XMPP_ IsNot Nothing Then XMPP_.Send(New agsXMPP.protocol.client.Message(Center, "FEP.INFOPRODUK." & PINTrx))
+        Else
+            YMSG_.SendYahooMessage(YMSG_.YmsgID, ServerYMID(0), "Server", "Get Info Produk", "FEP.INFOPRODUK." & PINTrx)
+        End If
     End Sub
 
      Private Sub Me_NeedToRequestInfoProduk(ByVal ymsg As YMSG2) Handles YMSG_.NeedToRequestInfoProduk

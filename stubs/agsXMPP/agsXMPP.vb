@@ -61,7 +61,11 @@ Namespace agsXMPP
         Private Pembaca As IO.StreamReader
         Private ReadOnly KunciTulis As New Object
 
+        ''' <summary>
+        ''' Nothing is sent while the link is not open.
+        ''' </summary>
         Public Sub Send(ByVal stanza As protocol.client.Message)
+            If Soket Is Nothing OrElse Not Soket.Connected Then Return
             Tulis(stanza.ToString())
         End Sub
 

@@ -1,0 +1,88 @@
+<Collection("Aplikasi")>
+Public Class UjiHarga
+    Private Function Baris() As String()()
+        Return Ui(Function() Forms.FrmHargaJualFee.LVHarga.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()).ToArray())
+    End Function
+
+    ''' <summary>
+    ''' Answers the input box of Interaction.InputBox with the given text.
+    ''' </summary>
+    Private Sub IsiInput(ByVal teks As String)
+        Dim kotak As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Any())
+        Tunggu(Function() kotak() IsNot Nothing, "the input box")
+        Ui(Sub()
+               Dim f As Form = kotak()
+               f.Controls.OfType(Of TextBox)().First().Text = teks
+               f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MenuHargaJual_MembukaDaftarJenisProduknya()
+        PastikanXMPP()
+        Ui(Sub() Aplikasi.FEP.PLNPrabayarToolStripMenuItem.PerformClick())
+        Assert.Equal("Token PLN", Ui(Function() Forms.FrmHargaJualFee.cbJenisProduk.Text))
+        Assert.Equal({"PLN20", "PLN50", "PLN100", "PLN200", "PLN500", "PLN1000"}, Baris().Select(Function(b) b(0)).ToArray())
+        Ui(Sub() Aplikasi.FEP.VoucherGameOnlineToolStripMenuItem.PerformClick())
+        Assert.Equal({"GR10", "GG10"}, Baris().Select(Function(b) b(0)).ToArray())
+        Ui(Sub() Aplikasi.FEP.PembayaranToolStripMenuItem.PerformClick())
+        Assert.Equal({"Pembayaran Online", "Biaya Admin", "0"}, Ui(Function() {Forms.FrmHargaJualFee.cbJenisProduk.Text, Forms.FrmHargaJualFee.LVHarga.Columns(3).Text, CStr(Forms.FrmHargaJualFee.LVHarga.Items.Count)}))
+        Ui(Sub() Aplikasi.FEP.PulsaElektrikToolStripMenuItem.PerformClick())
+        Assert.Contains(Baris(), Function(b) b(0) = "SA10" AndAlso b(2) = "10450" AndAlso b(3) = "11500")
+        Ui(Sub() Forms.FrmHargaJualFee.Close())
+    End Sub
+
+    <Fact>
+    Public Sub SetHarga_MengubahDaftarProdukDanDisimpan()
+        PastikanXMPP()
+        Ui(Sub() Aplikasi.FEP.PulsaElektrikToolStripMenuItem.PerformClick())
+        Klik(Sub()
+                 Forms.FrmHargaJualFee.LVHarga.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "T10").Selected = True
+                 Forms.FrmHargaJualFee.SetHargaPulsaToolStripMenuItem.PerformClick()
+             End Sub)
+        IsiInput("13000")
+        Tunggu(Function() Forms.PulsaElektrik.cbProduk.Items.Contains("Tri 10000 (T10) [10300/13000]"), "the new price in the product list")
+        Assert.Contains(Baris(), Function(b) b(0) = "T10" AndAlso b(3) = "13000")
+        Ui(Sub() Forms.FrmHargaJualFee.btnSave.PerformClick())
+        Ui(Sub() LanneMex.My.MySettings.Default.Reload())
+        Dim tabel As New System.Data.DataTable("PRODUK")
+        tabel.Columns.Add("KODEPRODUK")
+        tabel.Columns.Add("HARGAJUAL")
+        tabel.ReadXml(New IO.StringReader(Ui(Function() LanneMex.My.MySettings.Default.xmlProduk)))
+        Assert.Equal("13000", tabel.Select("KODEPRODUK='T10'")(0)("HARGAJUAL"))
+        Ui(Sub() Forms.FrmHargaJualFee.Close())
+    End Sub
+
+    <Fact>
+    Public Sub SetBiayaAdminToken_HargaJualNominalDitambahBiaya()
+        PastikanXMPP()
+        Ui(Sub()
+               Aplikasi.FEP.PLNPrabayarToolStripMenuItem.PerformClick()
+               Forms.FrmHargaJualFee.cbJenisProduk.SelectedIndex = 0
+               Forms.FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
+           End Sub)
+        Klik(Sub()
+                 Forms.FrmHargaJualFee.LVHarga.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "PLN200").Selected = True
+                 Forms.FrmHargaJualFee.SetHargaPulsaToolStripMenuItem.PerformClick()
+             End Sub)
+        IsiInput("3000")
+        Tunggu(Function() Forms.ListrikPrabayar.cbProduk.Items.Contains("Token PLN 200.000 (PLN200) [200500/203000]"), "the new token price")
+        Assert.Contains(Baris(), Function(b) b(0) = "PLN200" AndAlso b(3) = "203000" AndAlso b(5) = "3000")
+        Ui(Sub() Forms.FrmHargaJualFee.Close())
+    End Sub
+
+    <Fact>
+    Public Sub AmbilDaftarHargaServer_MengisiUlangTabelProduk()
+        PastikanXMPP()
+        Ui(Sub()
+               Aplikasi.FEP.PulsaElektrikToolStripMenuItem.PerformClick()
+               Aplikasi.FEP.TableProduk.Select("KODEPRODUK='XR10'")(0)("HARGAJUAL") = 99999
+           End Sub)
+        Klik(Sub() Forms.FrmHargaJualFee.AmbilDaftarHargaMenurutServerToolStripMenuItem.PerformClick())
+        Assert.StartsWith("Action ini akan menghapus daftar harga Anda", Jawab("Yes"))
+        Tunggu(Function() Aplikasi.FEP.TableProduk.Select("KODEPRODUK='XR10'").Length = 1, "the server's list")
+        Assert.Equal(12000.0, Ui(Function() CDbl(Aplikasi.FEP.TableProduk.Select("KODEPRODUK='XR10'")(0)("HARGAJUAL"))))
+        Assert.Equal("", Ui(Function() LanneMex.My.MySettings.Default.xmlProduk))
+        Ui(Sub() Forms.FrmHargaJualFee.Close())
+    End Sub
+End Class
