@@ -21,7 +21,7 @@ prosodyctl --config "$cfg" register outlet2 localhost rahasia2
 prosodyctl --config "$cfg" register servicedesk xmpp.jp pusat
 
 # News site: the static folder stubs/news on port 80.
-open_port 80 || busybox httpd -p 127.0.0.1:80 -h "$stubs/news"
+open_port 80 || { nohup busybox httpd -f -p 127.0.0.1:80 -h "$stubs/news" >/dev/null 2>&1 & echo $! > "$run/news.pid"; }
 
 # Printer: cups with a cups-pdf queue as the default printer.
 cups_up() { lpstat -r 2>/dev/null | grep -q "scheduler is running"; }
