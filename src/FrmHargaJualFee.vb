@@ -396,9 +396,14 @@ Public Class FrmHargaJualFee
             My.Settings.xmlProduk = ""
             My.Settings.Save()
 
-            ' The table, the list view and every product combo are emptied before the request.
+            ' The table, the list view, every product list and every product combo are emptied
+            ' before the request, so the server's answer (code 90) fills them anew.
             FEP.TableProduk.Rows.Clear()
             Me.LVHarga.Items.Clear()
+            FEP.ListProdukPulsaReguler.Clear()
+            FEP.ListProdukTokenPLN.Clear()
+            FEP.ListProdukVoucherGame.Clear()
+            FEP.ListProdukPaketInternetBlackBerry.Clear()
 
             PulsaElektrik.cbProduk.Items.Clear()
             ListrikPrabayar.cbProduk.Items.Clear()

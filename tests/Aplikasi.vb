@@ -64,7 +64,13 @@ Friend Module Bantu
     End Sub
 
     Public Sub Klik(ByVal a As Action)
-        Aplikasi.FEP.BeginInvoke(a)
+        Aplikasi.FEP.BeginInvoke(Sub()
+                                     Try
+                                         a()
+                                     Catch ex As Exception
+                                         Aplikasi.Galat = ex
+                                     End Try
+                                 End Sub)
     End Sub
 
     Public Sub Tunggu(ByVal syarat As Func(Of Boolean), ByVal apa As String, Optional ByVal detik As Integer = 20)

@@ -83,6 +83,7 @@ Public Class UjiHarga
         Tunggu(Function() Aplikasi.FEP.TableProduk.Select("KODEPRODUK='XR10'").Length = 1, "the server's list")
         Assert.Equal(12000.0, Ui(Function() CDbl(Aplikasi.FEP.TableProduk.Select("KODEPRODUK='XR10'")(0)("HARGAJUAL"))))
         Assert.Equal("", Ui(Function() LanneMex.My.MySettings.Default.xmlProduk))
+        Tunggu(Function() Forms.PulsaElektrik.cbProduk.Items.Contains("XL 10000 (XR10) [10800/12000]") AndAlso Forms.ListrikPrabayar.cbProduk.Items.Count = 6, "the product combos filled anew")
         Ui(Sub() Forms.FrmHargaJualFee.Close())
     End Sub
 End Class
