@@ -144,6 +144,46 @@ Public Class UjiCetak
         AturKertas(0, False)
     End Sub
 
+    ' Presses OK on the dialog that the program opened with ShowDialog.
+    Private Shared Sub OKDialog(ByVal apa As String)
+        Dim dialog As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        Tunggu(Function() dialog() IsNot Nothing, apa)
+        Ui(Sub()
+               Dim semua As New List(Of Control)
+               Dim kumpul As Action(Of Control) = Sub(c)
+                                                      semua.Add(c)
+                                                      For Each anak As Control In c.Controls
+                                                          kumpul(anak)
+                                                      Next
+                                                  End Sub
+               kumpul(dialog())
+               semua.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WarnaDanPrinter_DipilihLewatDialognyaDanDisimpan()
+        Ui(Sub() Aplikasi.FEP.TSFormulir.PerformClick())
+        Tunggu(Function() Forms.Kertas_Formulir.Visible, "Printer dan Struk")
+        Assert.Equal(Ui(Function() LanneMex.FPEMod.CustomFont.Name), Ui(Function() CStr(Forms.Kertas_Formulir.cbFontFamily.SelectedItem)))
+        Klik(Sub()
+                 Forms.Kertas_Formulir.DlgWarna.Color = Color.Blue
+                 Forms.Kertas_Formulir.btnPilihWarna.PerformClick()
+             End Sub)
+        OKDialog("the colour dialog")
+        Tunggu(Function() LanneMex.My.MySettings.Default.FontColor = Color.Blue.ToArgb(), "the saved colour")
+        Assert.Equal(Color.Blue.ToArgb(), Ui(Function() CType(Forms.FrmTrxPulsaElektrik.myBrush, SolidBrush).Color.ToArgb()))
+        Klik(Sub() Forms.Kertas_Formulir.btnPrinterSettings.PerformClick())
+        OKDialog("the printer dialog")
+        Tunggu(Function() LanneMex.My.MySettings.Default.myPrinterSettings IsNot Nothing, "the saved printer")
+        Assert.Equal("PDF", Ui(Function() LanneMex.My.MySettings.Default.myPrinterSettings.PrinterName))
+        Ui(Sub()
+               Forms.Kertas_Formulir.Cancel_Button.PerformClick()
+               LanneMex.My.MySettings.Default.FontColor = Color.Black.ToArgb()
+               Forms.FrmTrxPulsaElektrik.myBrush = New SolidBrush(Color.Black)
+           End Sub)
+    End Sub
+
     <Fact>
     Public Sub GarisBantu_MembukaPratinjauUntukTiapKertas()
         Ui(Sub() Aplikasi.FEP.TSFormulir.PerformClick())

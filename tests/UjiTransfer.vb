@@ -64,3 +64,45 @@ Public Class UjiTransfer
         Assert.Equal({"Topup", "SA20", "SUKSES", "Telkomsel 20000 ", "21500"}, {k(2), k(3), k(5), k(7), k(13)})
     End Sub
 End Class
+
+<Collection("Aplikasi")>
+Public Class UjiLewatYMSG
+    <Fact>
+    Public Sub LewatYMSG_TransferDanBayarTagihanTerkirim()
+        Sesi.Putus()
+        Try
+            Ui(Sub()
+                   LanneMex.My.MySettings.Default.KoneksiXMPP = False
+                   Aplikasi.FEP.YMSG_.YMPWD = "rahasia"
+                   Aplikasi.FEP.TSStart.PerformClick()
+               End Sub)
+            Tunggu(Function() Aplikasi.FEP.tsClientState.Text = "Online", "a YMSG session")
+            Ui(Sub() Aplikasi.FEP.btnTranfer.PerformClick())
+            Klik(Sub()
+                     Forms.TransaksiTransfer.tbNoTujuan.Text = "081298765432"
+                     Forms.TransaksiTransfer.tbJumlah.Text = "2000"
+                     Forms.TransaksiTransfer.cbCounter.SelectedIndex = 1
+                     Forms.TransaksiTransfer.OK_Button.PerformClick()
+                 End Sub)
+            Jawab("Yes")
+            Tunggu(Function() Forms.FrmTransfer.LVTrxTransfer.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems(2).Text = "T2" AndAlso i.SubItems(3).Text = "2,000"), "the transfer over YMSG")
+            Ui(Sub()
+                   Forms.FrmTrxPulsaElektrik.btnClear.PerformClick()
+                   Aplikasi.FEP.Button4.PerformClick()
+                   Forms.Tagihan_Rekening.tbNoPelanggan.Text = "8888801234567890"
+                   PilihProduk(Forms.Tagihan_Rekening.cbProduk, "BPJSKS")
+                   Forms.Tagihan_Rekening.OK_Button.PerformClick()
+               End Sub)
+            Tunggu(Function() Forms.FrmTrxPulsaElektrik.lvPayment.Items.Count = 1, "the bill over YMSG")
+            Klik(Sub()
+                     Forms.FrmTrxPulsaElektrik.tbBayar.Text = "332500"
+                     Forms.FrmTrxPulsaElektrik.BtnPayAll.PerformClick()
+                 End Sub)
+            Jawab("Yes")
+            Assert.Equal("SUKSES: PEMBAYARAN BPJSKS: " & vbCrLf & "8888801234567890", Jawab("No"))
+        Finally
+            Sesi.Putus()
+            Ui(Sub() LanneMex.My.MySettings.Default.KoneksiXMPP = True)
+        End Try
+    End Sub
+End Class
