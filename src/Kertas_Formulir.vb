@@ -197,7 +197,9 @@ Public Class Kertas_Formulir
 
         rslt = FEP.PrintDialog.ShowDialog()
         If rslt = Windows.Forms.DialogResult.OK Then
-            ' Saved at once, whether the dialog later ends with OK or Cancel.
+            ' Saved at once, whether the dialog later ends with OK or Cancel. Mono reports Duplex 0
+            ' for a printer without duplex, a value the settings file cannot store.
+            If Not [Enum].IsDefined(GetType(Printing.Duplex), FEP.PrintDialog.PrinterSettings.Duplex) Then FEP.PrintDialog.PrinterSettings.Duplex = Printing.Duplex.Default
             My.Settings.myPrinterSettings = FEP.PrintDialog.PrinterSettings
             My.Settings.Save()
         End If
