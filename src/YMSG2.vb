@@ -25,8 +25,8 @@ Public Class YMSG2
     ''' password.
     ''' </summary>
     Public YToken As String = ""
-    Public ServerYMSG As String = "scs.msg.yahoo.com"
-    Public PortYMSG As Integer = 5050
+    Const ServerYMSG As String = "scs.msg.yahoo.com"
+    Const PortYMSG As Integer = 5050
 
     ''' <summary>
     ''' Runs while the client is online and sends a ping on every tick to keep the link alive.

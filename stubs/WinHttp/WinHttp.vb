@@ -25,10 +25,7 @@ Namespace WinHttp
         Private Metode, Alamat As String
         Private Asinkron As Boolean
 
-        Public Property [Option](ByVal opt As WinHttpRequestOption) As Object
-            Get
-                Return Opsi(opt)
-            End Get
+        Public WriteOnly Property [Option](ByVal opt As WinHttpRequestOption) As Object
             Set(ByVal value As Object)
                 Opsi(opt) = value
             End Set

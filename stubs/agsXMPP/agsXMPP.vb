@@ -9,22 +9,19 @@ Imports System.Xml.Linq
 Namespace agsXMPP
 
     ''' <summary>
-    ''' An address "user@server/resource"; every part but the server may be missing.
+    ''' An address "user@server/resource"; every part but the server may be missing, and the
+    ''' resource is only kept in the text.
     ''' </summary>
     Public Class Jid
         Private ReadOnly Teks As String
         Public ReadOnly Property User As String = ""
         Public ReadOnly Property Server As String = ""
-        Public ReadOnly Property Resource As String = ""
 
         Public Sub New(ByVal jid As String)
             Teks = If(jid, "")
             Dim sisa As String = Teks
             Dim garis As Integer = sisa.IndexOf("/"c)
-            If garis >= 0 Then
-                Resource = sisa.Substring(garis + 1)
-                sisa = sisa.Substring(0, garis)
-            End If
+            If garis >= 0 Then sisa = sisa.Substring(0, garis)
             Dim at As Integer = sisa.IndexOf("@"c)
             If at >= 0 Then User = sisa.Substring(0, at)
             Server = sisa.Substring(at + 1)
