@@ -77,6 +77,10 @@ Partial Public Class FEP
             FrmTrxPulsaElektrik.MdiParent = Me
             FrmTrxPulsaElektrik.Show()
             FrmTrxPulsaElektrik.BringToFront()
+            ' Once another MDI child was shown maximized, Mono leaves this one at a caption's size
+            ' while it calls it Maximized; restoring and maximizing it again fills the form.
+            FrmTrxPulsaElektrik.WindowState = FormWindowState.Normal
+            FrmTrxPulsaElektrik.WindowState = FormWindowState.Maximized
         End If
 
     End Sub

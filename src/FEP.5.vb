@@ -71,7 +71,6 @@ Partial Public Class FEP
             Me.Invoke(d, New Object() {})
         Else
             FrmTransfer.MdiParent = Me
-            FrmTransfer.Dock = DockStyle.Fill
             FrmTransfer.Show()
             FrmTransfer.BringToFront()
         End If

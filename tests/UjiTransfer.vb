@@ -18,6 +18,8 @@ Public Class UjiTransfer
     <Fact>
     Public Sub TransferDeposit_BalasanMenambahBarisDanSaldo()
         PastikanXMPP()
+        Dim tataLetak As Integer = 0
+        Ui(Sub() AddHandler Forms.FrmTransfer.Layout, Sub() tataLetak += 1)
         Dim sebelum As Integer = BarisTransfer().Length
         Assert.Equal("Anda akan melakukan transfer deposit senilai 50000 untuk nomor tujuan 081298765432. Lanjutkan?", Transfer("081298765432", "50000"))
         Assert.True(Ui(Function() Forms.FrmTransfer.Visible AndAlso Forms.FrmTransfer.Panel3.Controls.Contains(Forms.TransaksiTransfer)))
@@ -25,11 +27,24 @@ Public Class UjiTransfer
         Dim k As String() = BarisTransfer().Last()
         Assert.Equal({"T", "50,000", "081298765432", "Outlet Dua"}, {k(2), k(3), k(4), k(5)})
         Tunggu(Function() Aplikasi.FEP.TSSaldo.Text = Format(Val(k(6).Replace(",", "")), "Rp ###,###"), "the new balance")
+        ' The window is laid out once, not again and again (which freezes the screen).
+        Dim tataLetakSelesai As Integer = tataLetak
+        Threading.Thread.Sleep(500)
+        Assert.Equal(tataLetakSelesai, tataLetak)
+        ' Back to a purchase: the day's grid fills the main window again.
+        Ui(Sub() Aplikasi.FEP.btnPulsaElektrik.PerformClick())
+        Assert.True(Ui(Function() Forms.FrmTrxPulsaElektrik.Width >= Aplikasi.FEP.Controls.OfType(Of MdiClient)().First().ClientSize.Width))
     End Sub
 
     <Fact>
     Public Sub TransferKeNomorTakDikenalAtauMelebihiSaldoDitolak()
         PastikanXMPP()
+        Ui(Sub() Aplikasi.FEP.btnTranfer.PerformClick())
+        Klik(Sub()
+                 Forms.TransaksiTransfer.tbNoTujuan.Text = "0812"
+                 Forms.TransaksiTransfer.OK_Button.PerformClick()
+             End Sub)
+        Assert.Equal("Nomor tujuan transfer belum benar.", Jawab("OK"))
         Transfer("081200000000", "1000")
         Assert.Equal("Nomor 081200000000 tidak terdaftar.", Jawab("OK"))
         Transfer("081298765432", "900000000")
