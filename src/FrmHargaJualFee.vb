@@ -72,8 +72,11 @@ Public Class FrmHargaJualFee
 
             Case 2 'Token PLN
                 Me.LVHarga.Items.Clear()
-                TambahTabelToken()
-                ' On load the token rows get only four sub items, with no nominal or admin fee.
+                ' The menu that opens the form selects Token PLN before Show, so
+                ' cbJenisProduk_SelectedIndexChanged has added the token columns already.
+                If LVHarga.Columns("Nominal") Is Nothing Then TambahTabelToken()
+                ' The rows carry the nominal (sub item 4) and the admin fee (sub item 5) as
+                ' cbJenisProduk_SelectedIndexChanged gives them.
                 Dim rows As DataRow() = FEP.TableProduk.Select("JENIS=1")
                 Dim index As Integer = 0
                 For Each row As DataRow In rows
@@ -82,6 +85,8 @@ Public Class FrmHargaJualFee
                     Me.LVHarga.Items(index).SubItems.Add(row("NAMAPRODUK"))
                     Me.LVHarga.Items(index).SubItems.Add(row("HARGAMODAL"))
                     Me.LVHarga.Items(index).SubItems.Add(row("HARGAJUAL"))
+                    Me.LVHarga.Items(index).SubItems.Add(ProdukTokenPLN(FEP.GetIndeksKodeProdukTerdaftarDalamTokenPLN(row("KODEPRODUK"))).Split("(")(0))
+                    Me.LVHarga.Items(index).SubItems.Add(row("HARGAJUAL") - Val(ProdukTokenPLN(FEP.GetIndeksKodeProdukTerdaftarDalamTokenPLN(row("KODEPRODUK"))).Split("(")(0)))
                     If row("HARGAMODAL") <= row("HARGAJUAL") Then
                         Me.LVHarga.Items(index).ForeColor = Color.Green
                     Else
@@ -134,14 +139,15 @@ Public Class FrmHargaJualFee
 
     Private Sub HapusTabelToken()
         If Not LVHarga.Columns("Nominal") Is Nothing Then
-            ' Disposing a ColumnHeader detaches it from its ListView, which removes the column.
-            ' The Nothing checks let this run when the token columns were never added.
-            LVHarga.Columns("Nominal").Dispose()
+            ' RemoveByKey takes the column out of the ListView; under Mono, disposing a
+            ' ColumnHeader leaves it there. The Nothing checks let this run when the token columns
+            ' were never added.
+            LVHarga.Columns.RemoveByKey("Nominal")
         End If
 
 
         If Not LVHarga.Columns("Biaya Admin") Is Nothing Then
-            LVHarga.Columns("Biaya Admin").Dispose()
+            LVHarga.Columns.RemoveByKey("Biaya Admin")
         End If
     End Sub
 

@@ -1,5 +1,10 @@
 <Collection("Aplikasi")>
 Public Class UjiHarga
+    ' The column headers in the order the screen shows them.
+    Private Function Kolom() As String()
+        Return Ui(Function() Forms.FrmHargaJualFee.LVHarga.Columns.Cast(Of ColumnHeader)().OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Text).ToArray())
+    End Function
+
     Private Function Baris() As String()()
         Return Ui(Function() Forms.FrmHargaJualFee.LVHarga.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()).ToArray())
     End Function
@@ -23,12 +28,14 @@ Public Class UjiHarga
         Ui(Sub() Aplikasi.FEP.PLNPrabayarToolStripMenuItem.PerformClick())
         Assert.Equal("Token PLN", Ui(Function() Forms.FrmHargaJualFee.cbJenisProduk.Text))
         Assert.Equal({"PLN20", "PLN50", "PLN100", "PLN200", "PLN500", "PLN1000"}, Baris().Select(Function(b) b(0)).ToArray())
+        Assert.Equal({"Kode Produk", "Keterangan", "Modal", "Nominal", "Biaya Admin", "Harga Jual"}, Kolom())
+        Ui(Sub() Forms.FrmHargaJualFee.cbJenisProduk.SelectedIndex = 0)
+        Assert.Equal({"Kode Produk", "Keterangan", "Modal", "Harga Jual"}, Kolom())
+        Assert.Contains(Baris(), Function(b) b(0) = "SA10" AndAlso b(2) = "10450" AndAlso b(3) = "11500")
         Ui(Sub() Aplikasi.FEP.VoucherGameOnlineToolStripMenuItem.PerformClick())
         Assert.Equal({"GR10", "GG10"}, Baris().Select(Function(b) b(0)).ToArray())
         Ui(Sub() Aplikasi.FEP.PembayaranToolStripMenuItem.PerformClick())
         Assert.Equal({"Pembayaran Online", "Biaya Admin", "0"}, Ui(Function() {Forms.FrmHargaJualFee.cbJenisProduk.Text, Forms.FrmHargaJualFee.LVHarga.Columns(3).Text, CStr(Forms.FrmHargaJualFee.LVHarga.Items.Count)}))
-        Ui(Sub() Aplikasi.FEP.PulsaElektrikToolStripMenuItem.PerformClick())
-        Assert.Contains(Baris(), Function(b) b(0) = "SA10" AndAlso b(2) = "10450" AndAlso b(3) = "11500")
         Ui(Sub() Forms.FrmHargaJualFee.Close())
     End Sub
 
@@ -56,18 +63,14 @@ Public Class UjiHarga
     <Fact>
     Public Sub SetBiayaAdminToken_HargaJualNominalDitambahBiaya()
         PastikanXMPP()
-        Ui(Sub()
-               Aplikasi.FEP.PLNPrabayarToolStripMenuItem.PerformClick()
-               Forms.FrmHargaJualFee.cbJenisProduk.SelectedIndex = 0
-               Forms.FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
-           End Sub)
+        Ui(Sub() Aplikasi.FEP.PLNPrabayarToolStripMenuItem.PerformClick())
         Klik(Sub()
                  Forms.FrmHargaJualFee.LVHarga.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "PLN200").Selected = True
                  Forms.FrmHargaJualFee.SetHargaPulsaToolStripMenuItem.PerformClick()
              End Sub)
         IsiInput("3000")
         Tunggu(Function() Forms.ListrikPrabayar.cbProduk.Items.Contains("Token PLN 200.000 (PLN200) [200500/203000]"), "the new token price")
-        Assert.Contains(Baris(), Function(b) b(0) = "PLN200" AndAlso b(3) = "203000" AndAlso b(5) = "3000")
+        Assert.Contains(Baris(), Function(b) b(0) = "PLN200" AndAlso b(3) = "203000" AndAlso b(4) = "200000" AndAlso b(5) = "3000")
         Ui(Sub() Forms.FrmHargaJualFee.Close())
     End Sub
 
