@@ -88,6 +88,8 @@ Partial Public Class FEP
 
         FindFont()
 
+        ' Mono raises MouseHover for the running text on its TextBox, not on the ToolStripTextBox.
+        AddHandler tbRunningText.TextBox.MouseHover, AddressOf tbRunningText_MouseHover
 
         ' Show creates each product form and its controls before its button handler runs.
         PulsaElektrik.Visible = False

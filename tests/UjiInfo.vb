@@ -12,9 +12,11 @@ Public Class UjiInfo
     Public Sub TeksBerjalan_MemuatBeritaDanBerhentiSaatDisentuh()
         Dim berita As String = File.ReadAllText(Path.Combine(FolderBerita, "newinfo.php"))
         Tunggu(Function() (Aplikasi.FEP.teksRunning & Aplikasi.FEP.teksRunning).Contains(Aplikasi.FEP.ProtoTeksRunning & berita), "the news in the running text")
-        Dim sentuh As Reflection.MethodInfo = GetType(ToolStripItem).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ' What Mono raises for a mouse resting on the running text and leaving it: MouseHover of
+        ' the ToolStripTextBox's TextBox, then MouseLeave of the ToolStripTextBox.
+        Dim sentuh As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim tinggal As Reflection.MethodInfo = GetType(ToolStripItem).GetMethod("OnMouseLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Ui(Sub() sentuh.Invoke(Aplikasi.FEP.tbRunningText, {EventArgs.Empty}))
+        Ui(Sub() sentuh.Invoke(Aplikasi.FEP.tbRunningText.TextBox, {EventArgs.Empty}))
         Dim diam As String = TeksBerjalan()
         Threading.Thread.Sleep(600)
         Assert.Equal(diam, TeksBerjalan())
