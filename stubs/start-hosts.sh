@@ -20,8 +20,10 @@ prosodyctl --config "$cfg" register outlet localhost rahasia
 prosodyctl --config "$cfg" register outlet2 localhost rahasia2
 prosodyctl --config "$cfg" register servicedesk xmpp.jp pusat
 
-# News site: the static folder stubs/news on port 80.
-open_port 80 || { nohup busybox httpd -f -p 127.0.0.1:80 -h "$stubs/news" >/dev/null 2>&1 & echo $! > "$run/news.pid"; }
+# News site: the static folder stubs/news of this checkout on port 80, started anew.
+if [ -f "$run/news.pid" ]; then kill "$(cat "$run/news.pid")" 2>/dev/null || true; fi
+for i in $(seq 50); do open_port 80 || break; sleep 0.2; done
+nohup busybox httpd -f -p 127.0.0.1:80 -h "$stubs/news" >/dev/null 2>&1 & echo $! > "$run/news.pid"
 
 # Printer: cups with a cups-pdf queue as the default printer.
 cups_up() { lpstat -r 2>/dev/null | grep -q "scheduler is running"; }
