@@ -177,6 +177,10 @@ Public Class FrmHargaJualFee
 
     End Sub
 
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
     Private Sub CMSHargaPulsaElektrik_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CMSHargaPulsaElektrik.Opening
         If Me.LVHarga.SelectedItems.Count > 0 Then
         Else

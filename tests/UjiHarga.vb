@@ -57,7 +57,10 @@ Public Class UjiHarga
         tabel.Columns.Add("HARGAJUAL")
         tabel.ReadXml(New IO.StringReader(Ui(Function() LanneMex.My.MySettings.Default.xmlProduk)))
         Assert.Equal("13000", tabel.Select("KODEPRODUK='T10'")(0)("HARGAJUAL"))
-        Ui(Sub() Forms.FrmHargaJualFee.Close())
+        ' Save leaves the form open; Cancel closes it.
+        Dim formHarga As FrmHargaJualFee = Ui(Function() Forms.FrmHargaJualFee)
+        Ui(Sub() formHarga.btnCancel.PerformClick())
+        Assert.False(Ui(Function() formHarga.Visible))
     End Sub
 
     <Fact>
