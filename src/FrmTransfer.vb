@@ -11,6 +11,11 @@ Public Class FrmTransfer
         AddListViewItem(LstViewItem)
     End Sub
 
+    ' A closed form lets go of FEP's event; the next showing is a new form with its own handler.
+    Private Sub FrmTransfer_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        FEP_ = Nothing
+    End Sub
+
     Private Sub AddListViewItem(ByVal listviewItem As ListViewItem)
         If InvokeRequired Then
             Dim d As New AddListViewItemCallback(AddressOf AddListViewItem)

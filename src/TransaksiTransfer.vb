@@ -6,21 +6,27 @@ Public Class TransaksiTransfer
     Private WithEvents FEP_ As FEP = FEP
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' Only the length is checked. With MaxLength 13, this accepts 11 to 13 characters, whether
-        ' they are digits or not.
-        If tbNoTujuan.Text.Length < 11 Then
+        ' With MaxLength 13, this accepts 11 to 13 digits; a dot would split the request's fields.
+        If tbNoTujuan.Text.Length < 11 OrElse Not tbNoTujuan.Text.All(AddressOf Char.IsDigit) Then
             MsgBox("Nomor tujuan transfer belum benar.", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
-        If Not IsNumeric(tbJumlah.Text) Then
+        ' Digits only: a decimal point, group separator or exponent would go into the request.
+        If Not IsNumeric(tbJumlah.Text) OrElse Not tbJumlah.Text.All(AddressOf Char.IsDigit) Then
             MsgBox("Jumlah transfer belum benar.", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
-        ' IsNumeric already passed, so this only rejects zero and negative amounts.
+        ' The digits already passed, so this only rejects a zero amount.
         If Val(tbJumlah.Text) <= 0 Then
             MsgBox("Jumlah transfer belum benar.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        If cbCounter.SelectedItem Is Nothing Then
+            MsgBox("Anda belum menentukan counter transaksi.", MsgBoxStyle.Exclamation, "Kesalahan")
+            cbCounter.Focus()
             Exit Sub
         End If
 

@@ -45,6 +45,18 @@ Public Class UjiTransfer
                  Forms.TransaksiTransfer.OK_Button.PerformClick()
              End Sub)
         Assert.Equal("Nomor tujuan transfer belum benar.", Jawab("OK"))
+        Klik(Sub()
+                 Forms.TransaksiTransfer.tbNoTujuan.Text = "081298765432"
+                 Forms.TransaksiTransfer.tbJumlah.Text = "1.000"
+                 Forms.TransaksiTransfer.OK_Button.PerformClick()
+             End Sub)
+        Assert.Equal("Jumlah transfer belum benar.", Jawab("OK"))
+        Klik(Sub()
+                 Forms.TransaksiTransfer.tbJumlah.Text = "1000"
+                 Forms.TransaksiTransfer.cbCounter.SelectedIndex = -1
+                 Forms.TransaksiTransfer.OK_Button.PerformClick()
+             End Sub)
+        Assert.Equal("Anda belum menentukan counter transaksi.", Jawab("OK"))
         Transfer("081200000000", "1000")
         Assert.Equal("Nomor 081200000000 tidak terdaftar.", Jawab("OK"))
         Transfer("081298765432", "900000000")
