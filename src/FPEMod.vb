@@ -26,9 +26,8 @@ Public Module FPEMod
             msg = msg & "========================================================================" & vbNewLine
         Next
         If Not (Data Is Nothing) Then
-            ' Data is joined with &, which converts it to String at run time. An object that has
-            ' no string conversion raises an InvalidCastException here, inside the error handler.
-            msg += ("Data: " & Data & vbNewLine)
+            ' ToString gives every object a text, so any Data can be logged.
+            msg += ("Data: " & Data.ToString() & vbNewLine)
         End If
 
 
@@ -846,7 +845,7 @@ Public Module FPEMod
             Case UkuranKertas.A4_Dibagi_3
                 Return New System.Drawing.Printing.PaperSize("A4 Dibagi 3", CMtoHundrethOfInch(21), CMtoHundrethOfInch(10))
             Case UkuranKertas.A4_Dibagi_4
-                Return New System.Drawing.Printing.PaperSize("A4 Dibagi 2", CMtoHundrethOfInch(21), CMtoHundrethOfInch(7))
+                Return New System.Drawing.Printing.PaperSize("A4 Dibagi 4", CMtoHundrethOfInch(21), CMtoHundrethOfInch(7))
             Case UkuranKertas.Thermal_58mm
                 Return New System.Drawing.Printing.PaperSize("Thermal 58mm", CMtoHundrethOfInch(6), CMtoHundrethOfInch(7))
             Case Else
@@ -953,6 +952,25 @@ Public Module FPEMod
     ''' </summary>
     Public CustomFont As Font = FrmTrxPulsaElektrik.TextBox1.Font
     Public PINTrx, NamaUsaha As String
+
+    ''' <summary>
+    ''' Passwords and the PIN are saved in the user settings protected for the current user, as
+    ''' Base64 text.
+    ''' </summary>
+    Function Lindungi(ByVal Teks As String) As String
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(Teks), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' A saved value that cannot be unprotected, one saved before protection, is read as it stands.
+    ''' </summary>
+    Function BukaLindungan(ByVal Teks As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(Teks), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return Teks
+        End Try
+    End Function
 
     Public ServerYMID() As String = {"fymcenter1", "fymcenter2"}
     Public ConnString As String = ""
@@ -1083,6 +1101,7 @@ Public Module FPEMod
                     My.Settings.Save()
                 End If
             Next
+            installedFonts.Dispose()
         Else
             ' Only the name is saved here, and CurrFontSize is left unchanged.
             My.Settings.CustFont = FrmTrxPulsaElektrik.TextBox1.Font.Name

@@ -222,18 +222,19 @@ Partial Public Class FEP
 
 
             ' Only the user part is passed because the server was set in the constructor.
-            XMPP_.Open(JID_.User, My.Settings.JPassword)
+            XMPP_.Open(JID_.User, BukaLindungan(My.Settings.JPassword))
 
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            XMPP_.Close()
+            XMPPStop()
         End Try
     End Sub
 
 
     Sub XMPPStop()
-        XMPP_.Close()
+        ' A JID that failed to parse leaves no connection to close.
+        If XMPP_ IsNot Nothing Then XMPP_.Close()
 
         KoneksiYMSG.Enabled = True
         KoneksiYMSG.Enabled = True

@@ -9,12 +9,12 @@ Public Class KoneksiXMPP
         'Tampilkan save account XMPP
         tbJID.Text = My.Settings.JID
         FEP.JID_ = New Jid(My.Settings.JID)
-        tbJPWD.Text = My.Settings.JPassword
-        FEP.JPassword = My.Settings.JPassword
+        tbJPWD.Text = BukaLindungan(My.Settings.JPassword)
+        FEP.JPassword = BukaLindungan(My.Settings.JPassword)
         tbNama.Text = My.Settings.namaoutlet
         NamaUsaha = My.Settings.namaoutlet
-        tbPIN.Text = My.Settings.pintrx
-        PINTrx = My.Settings.pintrx
+        tbPIN.Text = BukaLindungan(My.Settings.pintrx)
+        PINTrx = BukaLindungan(My.Settings.pintrx)
     End Sub
 
     'OK
@@ -22,11 +22,11 @@ Public Class KoneksiXMPP
         'Simpan profile dan mulai koneksi
         My.Settings.JID = tbJID.Text
         FEP.JID_ = New Jid(tbJID.Text)
-        My.Settings.JPassword = tbJPWD.Text
+        My.Settings.JPassword = Lindungi(tbJPWD.Text)
         FEP.JPassword = tbJPWD.Text
         My.Settings.namaoutlet = tbNama.Text
         NamaUsaha = tbNama.Text
-        My.Settings.pintrx = tbPIN.Text
+        My.Settings.pintrx = Lindungi(tbPIN.Text)
         PINTrx = tbPIN.Text
         My.Settings.KoneksiXMPP = True ' Set Koneksi XMPP additional check
         My.Settings.Save()
@@ -50,9 +50,9 @@ Public Class KoneksiXMPP
 
     Private Sub KoneksiXMPP_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Hide()
-        ' Closing only hides the dialog, so this instance and its typed values survive for the
-        ' next showing and Load runs only once.
-        e.Cancel = True
+        ' Closing by the user only hides the dialog, so this instance and its typed values survive
+        ' for the next showing and Load runs only once. Application exit and shutdown close it.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub KoneksiXMPP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -3,21 +3,21 @@ Public Class KoneksiYMSG
         tbYMID.Text = My.Settings.yahooid
         FEP.YMSG_.YmsgID = My.Settings.yahooid
 
-        tbYMPWD.Text = My.Settings.ypassword
-        FEP.YMSG_.YMPWD = My.Settings.ypassword
+        tbYMPWD.Text = BukaLindungan(My.Settings.ypassword)
+        FEP.YMSG_.YMPWD = BukaLindungan(My.Settings.ypassword)
 
         tbNama.Text = My.Settings.namaoutlet
         NamaUsaha = My.Settings.namaoutlet
 
-        tbPIN.Text = My.Settings.pintrx
-        PINTrx = My.Settings.pintrx
+        tbPIN.Text = BukaLindungan(My.Settings.pintrx)
+        PINTrx = BukaLindungan(My.Settings.pintrx)
 
         FEP.YMSG_.YToken = My.Settings.YToken
 
     End Sub
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim mulaikoneksi As Boolean
-        If (My.Settings.yahooid <> tbYMID.Text) Or (My.Settings.ypassword <> tbYMPWD.Text) Then
+        If (My.Settings.yahooid <> tbYMID.Text) Or (BukaLindungan(My.Settings.ypassword) <> tbYMPWD.Text) Then
             My.Settings.YToken = ""
             FEP.YMSG_.YToken = ""
         End If
@@ -25,13 +25,13 @@ Public Class KoneksiYMSG
         My.Settings.yahooid = tbYMID.Text.Replace("@yahoo.com", "").Replace("@yahoo.co.id", "")
         FEP.YMSG_.YmsgID = tbYMID.Text.Replace("@yahoo.com", "").Replace("@yahoo.co.id", "")
 
-        My.Settings.ypassword = tbYMPWD.Text
+        My.Settings.ypassword = Lindungi(tbYMPWD.Text)
         FEP.YMSG_.YMPWD = tbYMPWD.Text
 
         My.Settings.namaoutlet = tbNama.Text
         NamaUsaha = tbNama.Text
 
-        My.Settings.pintrx = tbPIN.Text
+        My.Settings.pintrx = Lindungi(tbPIN.Text)
         PINTrx = tbPIN.Text
 
         My.Settings.KoneksiXMPP = False
@@ -61,10 +61,10 @@ Public Class KoneksiYMSG
     End Sub
 
     Private Sub Koneksi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing only hides the form, so the same instance and its fields are reused on the next
-        ' show.
+        ' Closing by the user only hides the form, so the same instance and its fields are reused on
+        ' the next show. Application exit and shutdown close it.
         Me.Hide()
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub Koneksi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

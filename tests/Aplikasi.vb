@@ -104,6 +104,16 @@ Friend Module Bantu
                   End Function)
     End Function
 
+    ''' <summary>
+    ''' Raises the form's FormClosing as an application exit does and tells whether the form
+    ''' cancelled it.
+    ''' </summary>
+    Public Function BatalSaatAplikasiKeluar(ByVal form As Func(Of Form)) As Boolean
+        Dim keluar As New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)
+        Ui(Sub() GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form(), {keluar}))
+        Return keluar.Cancel
+    End Function
+
     Public Function AdaKotakPesan() As Boolean
         Thread.Sleep(500)
         Return Ui(Function() KotakPesan() IsNot Nothing)

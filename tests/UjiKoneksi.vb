@@ -13,10 +13,19 @@ Public Class UjiKoneksi
                  Forms.KoneksiXMPP.OK_Button.PerformClick()
              End Sub)
         Assert.Equal("Mulai koneksi sekarang?", Jawab("No"))
-        Assert.Equal({"outlet@localhost", "rahasia", "Outlet Satu", "1234", "True"}, Ui(Function() New String() {LanneMex.My.MySettings.Default.JID, LanneMex.My.MySettings.Default.JPassword,
-                                                                                                             LanneMex.My.MySettings.Default.namaoutlet, LanneMex.My.MySettings.Default.pintrx, CStr(LanneMex.My.MySettings.Default.KoneksiXMPP)}))
+        Dim simpan As String() = Ui(Function() New String() {LanneMex.My.MySettings.Default.JID, LanneMex.My.MySettings.Default.JPassword,
+                                                             LanneMex.My.MySettings.Default.namaoutlet, LanneMex.My.MySettings.Default.pintrx, CStr(LanneMex.My.MySettings.Default.KoneksiXMPP)})
+        Assert.Equal({"outlet@localhost", "Outlet Satu", "True"}, {simpan(0), simpan(2), simpan(4)})
+        ' The password and the PIN are saved protected, and read back as typed.
+        Assert.DoesNotContain("rahasia", simpan(1))
+        Assert.NotEqual("1234", simpan(3))
+        Assert.Equal({"rahasia", "1234"}, Ui(Function() {Forms.KoneksiXMPP.tbJPWD.Text, LanneMex.FPEMod.PINTrx}))
         Assert.False(Ui(Function() Forms.KoneksiXMPP.Visible))
+        Assert.False(BatalSaatAplikasiKeluar(Function() Forms.KoneksiXMPP))
         Assert.Equal("Start", Ui(Function() Aplikasi.FEP.TSStart.Text))
+        Ui(Sub() Aplikasi.FEP.TSStart.PerformClick())
+        Tunggu(Function() Aplikasi.FEP.tsClientState.Text = "Online", "a session with the saved password")
+        Sesi.Putus()
     End Sub
 
     <Fact>
