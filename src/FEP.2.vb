@@ -30,7 +30,8 @@ Partial Public Class FEP
     Private Sub XMPP_OnMessage(ByVal sender As Object, ByVal msg As Message) Handles XMPP_.OnMessage
         ' Only messages from the central server's bare JID are handled; all others are ignored.
         If msg.From.Bare = Center.Bare Then
-            Dim tmp1 As String = msg.Body
+            ' A message without a body, such as a chat-state notification, reads as empty text.
+            Dim tmp1 As String = If(msg.Body, "")
             ' Tabs become Chr(1), line feeds Chr(2) and Chr(255) Chr(3), so a tab followed by
             ' "FEP" is the command delimiter used by the split below.
             tmp1 = tmp1.Replace(Chr(Keys.Tab), Chr(1)).Replace(Chr(Keys.Tab), Chr(1)).Replace(Chr(Keys.LineFeed), Chr(2)).Replace(Chr(Keys.LineFeed), Chr(2)).Replace(Chr(255), Chr(3)).Replace(Chr(255), Chr(3))
@@ -88,9 +89,8 @@ Partial Public Class FEP
             Dim d As New AddTrxListviewItemCallBack(AddressOf AddTrxListviewItem)
             Invoke(d, lvItem)
         Else
-            ' FindItemWithText matches the first item whose text begins with the value, so a
-            ' matching row stops the add.
-            If My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.FindItemWithText(lvItem.SubItems(0).Text) IsNot Nothing Then Exit Sub
+            ' A row with the same transaction number stops the add.
+            If My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = lvItem.SubItems(0).Text) Then Exit Sub
             My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Items.Add(lvItem)
             My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Sorting = System.Windows.Forms.SortOrder.Descending
             My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Sort()
@@ -114,7 +114,7 @@ Partial Public Class FEP
             Dim d As New PrintStrukPPOBCallBack(AddressOf PrintStrukPPOB)
             Invoke(d, notrx)
         Else
-            Dim LV As ListViewItem = My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.FindItemWithText(notrx)
+            Dim LV As ListViewItem = My.Forms.FrmTrxPulsaElektrik.LVTrxPulsaElektrik.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = notrx)
             If LV IsNot Nothing Then
                 LV.Selected = True
                 LV.EnsureVisible()

@@ -180,10 +180,8 @@ Partial Public Class FEP
                                 Case "SaldoAkhir"
                                     SaldoAkhir = Val(Parameter(1))
                                 Case "VSN"
-                                    ' The column shows N/A whenever a VSN field is present,
-                                    ' whatever its value. Without the field the column stays
-                                    ' empty.
-                                    VSN = "N/A"
+                                    ' Without the field the column stays empty.
+                                    VSN = Parameter(1)
                                 Case "Rebat"
                                     Rebat = Val(Parameter(1))
                                 Case "Provider"

@@ -49,8 +49,8 @@ Partial Public Class FEP
 
     End Function
     ''' <summary>
-    ''' Zero-based position of the first matching entry, for callers that address the list by index.
-    ''' If two entries carry the same code, the earlier one wins.
+    ''' Zero-based position of the first matching entry, for callers that address the list by index,
+    ''' or -1 when no entry has the code. If two entries carry the same code, the earlier one wins.
     ''' </summary>
     Public Function GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(ByVal KodeProduk As String) As Integer
         Try
@@ -59,7 +59,7 @@ Partial Public Class FEP
                     Return i
                 End If
             Next
-            Return False
+            Return -1
         Catch ex As Exception
             MsgBox(ex.InnerException.ToString)
         End Try
@@ -157,7 +157,7 @@ Partial Public Class FEP
                     Return itemstring
                 End If
             Next
-            Return False
+            Return ""
         Catch ex As Exception
             MsgBox(ex.InnerException.ToString)
         End Try
@@ -216,7 +216,7 @@ Partial Public Class FEP
                     Return itemstring
                 End If
             Next
-            Return False
+            Return ""
         Catch ex As Exception
             MsgBox(ex.InnerException.ToString)
         End Try
@@ -228,7 +228,7 @@ Partial Public Class FEP
                     Return i
                 End If
             Next
-            Return False
+            Return -1
         Catch ex As Exception
             MsgBox(ex.InnerException.ToString)
         End Try
@@ -452,14 +452,14 @@ Partial Public Class FEP
 
      Private Sub PLNPrabayarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PLNPrabayarToolStripMenuItem.Click
         FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
-        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
+        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PLNPrabayar
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
     End Sub
 
      Private Sub VoucherGameOnlineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VoucherGameOnlineToolStripMenuItem.Click
         FrmHargaJualFee.cbJenisProduk.SelectedIndex = 4
-        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
+        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.VoucherGame
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
     End Sub

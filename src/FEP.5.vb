@@ -20,7 +20,7 @@ Partial Public Class FEP
     Private Sub PembayaranToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PembayaranToolStripMenuItem.Click
         ' Index 3 must exist in the combo's items, or this assignment throws.
         FrmHargaJualFee.cbJenisProduk.SelectedIndex = 3
-        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
+        FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.Pembayaran
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
     End Sub

@@ -87,6 +87,11 @@ Public Class UjiPembelian
         Dim baris As ListViewItem = Transaksi("999999999999")
         Assert.Equal({"Gagal_NomorSalah", "Nomor pelanggan salah"}, {Kolom(baris)(5), Kolom(baris)(16)})
         Assert.Equal(Color.Red, Ui(Function() baris.ForeColor))
+        ' The token number of a VSN the center sends goes into the VSN column.
+        Dim noTrx As String = NoTrxBaru()
+        KirimDariPusat(Balasan(12, "NoTrx", noTrx, "TglWkt", Waktu(Now), "KodeProduk", "PLN20", "NoPonsel", "123412341234", "VSN", "1111-2222 KWH: 13.8"))
+        Jawab("OK")
+        Assert.Equal("1111-2222", Kolom(BarisNoTrx(noTrx))(6))
     End Sub
 
     <Fact>
