@@ -58,13 +58,13 @@ Public Class FrmTrxPulsaElektrik
         Else
             lvPayment.Items.Add(listviewItem)
             ' The total is rebuilt from every queued row, not added to, so it stays right whatever
-            ' rows are already there. Column 2 (Jumlah) is read with "," removed, because Val
-            ' would stop at the first comma.
+            ' rows are already there. Column 2 (Jumlah) is read with the culture's group separator
+            ' removed, because Val would stop at it.
             Dim ttlTagihan As Double = 0
             If lvPayment.Items.Count > 0 Then
                 Dim i As Integer
                 For i = 0 To lvPayment.Items.Count - 1
-                    ttlTagihan += Val(lvPayment.Items(i).SubItems.Item(2).Text.Replace(",", ""))
+                    ttlTagihan += Val(lvPayment.Items(i).SubItems.Item(2).Text.Replace(NumberFormatInfo.CurrentInfo.NumberGroupSeparator, ""))
                 Next
             End If
             ' In a culture with a comma group separator, 1250000 shows as "1,250,000", and an
@@ -172,6 +172,7 @@ Public Class FrmTrxPulsaElektrik
             ' Show the Dialog for Preview
             PrnPrew.ShowDialog()
             PrnPrew.BringToFront()
+            PrnPrew.Dispose()
         Else
             PrintDocument1.DefaultPageSettings = pr
             PrintDocument1.PrinterSettings = My.Settings.myPrinterSettings
@@ -705,7 +706,7 @@ Public Class FrmTrxPulsaElektrik
             If lvPayment.Items.Count > 0 Then
                 Dim i As Integer
                 For i = 0 To lvPayment.Items.Count - 1
-                    ttlTagihan += Val(lvPayment.Items(i).SubItems.Item(2).Text.Replace(",", ""))
+                    ttlTagihan += Val(lvPayment.Items(i).SubItems.Item(2).Text.Replace(NumberFormatInfo.CurrentInfo.NumberGroupSeparator, ""))
                 Next
             End If
             lblTotalTransaksi.Text = Format(ttlTagihan, "###,##0")
@@ -777,9 +778,9 @@ Public Class FrmTrxPulsaElektrik
 
     Private Sub tbBayar_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBayar.TextChanged
         Dim kembalian As Double
-        ' Only "," is removed before Val. With a total of "152,500" and cash of "200000", the
-        ' change is 47500 and is shown as "47,500".
-        kembalian = Val(tbBayar.Text.Replace(",", "")) - Val(lblTotalTransaksi.Text.Replace(",", ""))
+        ' The culture's group separator is removed before Val, as in BtnPayAll_Click. With a total
+        ' of "152,500" and cash of "200000", the change is 47500 and is shown as "47,500".
+        kembalian = Val(tbBayar.Text.Replace(NumberFormatInfo.CurrentInfo.NumberGroupSeparator, "")) - Val(lblTotalTransaksi.Text.Replace(NumberFormatInfo.CurrentInfo.NumberGroupSeparator, ""))
         ' A negative change means too little cash: it is shown with a minus sign and the amount
         ' turns red. Zero or more turns green.
         If kembalian < 0 Then

@@ -25,6 +25,21 @@ Public Class UjiTagihan
         Dim k As String() = Kolom(Transaksi("538711223344"))
         Assert.Equal({"PPOB-Pay", "PLN", "SUKSES", "AHMAD YANI", "DES2026", "152500", "2500", "155000"}, {k(2), k(3), k(5), k(7), k(8), k(11), k(12), k(13)})
         Assert.Equal(0, Ui(Function() Forms.FrmTrxPulsaElektrik.lvPayment.Items.Count))
+        ' On a machine that groups with "." the total and the change read the same. (A call runs
+        ' under the culture of the thread that makes it.)
+        Dim budaya As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("id-ID")
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
+            CekTagihan("PDAMPDG", "0100234")
+            Tunggu(Function() Forms.FrmTrxPulsaElektrik.lvPayment.Items.Count = 1, "the bill under id-ID")
+            Ui(Sub() Forms.FrmTrxPulsaElektrik.tbBayar.Text = "100.000")
+            Assert.Equal({"89.500", "10.500"}, Ui(Function() {Forms.FrmTrxPulsaElektrik.lblTotalTransaksi.Text, Forms.FrmTrxPulsaElektrik.lblKembalian.Text}))
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Nothing
+            Threading.Thread.CurrentThread.CurrentCulture = budaya
+            Ui(Sub() Forms.FrmTrxPulsaElektrik.btnClear.PerformClick())
+        End Try
     End Sub
 
     <Fact>
