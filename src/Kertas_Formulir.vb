@@ -36,13 +36,13 @@ Public Class Kertas_Formulir
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form and cancels the close, so this one instance and its control
-    ''' values live on until it is shown again.
+    ''' Closing by the user only hides the form and cancels the close, so this one instance and its
+    ''' control values live on until it is shown again. Application exit and shutdown still close it.
     ''' </summary>
     Private Sub Kertas_Formulir_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Tukar event menjadi hide, bukan close
         Me.Hide()
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub ListingFontFamily()
@@ -137,12 +137,13 @@ Public Class Kertas_Formulir
                 e.Graphics.DrawLine(myPen, x1, y3Fourth, x2, y3Fourth)
 
         End Select
+        myPen.Dispose()
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbRangkap.TextChanged
-        ' Runs on every keystroke, so clearing the box to retype also shows the message. IsNumeric
-        ' accepts decimals too.
-        If IsNumeric(tbRangkap.Text) Then
+        ' Runs on every keystroke, so clearing the box to retype also shows the message. Only a
+        ' whole number of copies that fits a Short passes.
+        If Short.TryParse(tbRangkap.Text, Globalization.NumberStyles.None, Nothing, Nothing) Then
         Else
             MsgBox("Harus bilangan bulat")
         End If
@@ -156,6 +157,7 @@ Public Class Kertas_Formulir
             btnPilihWarna.BackColor = DlgWarna.Color
             My.Settings.FontColor = DlgWarna.Color.ToArgb()
             My.Settings.Save()
+            FrmTrxPulsaElektrik.myBrush.Dispose()
             FrmTrxPulsaElektrik.myBrush = New SolidBrush(Color.FromArgb(My.Settings.FontColor))
         End If
     End Sub
@@ -189,6 +191,7 @@ Public Class Kertas_Formulir
         myPageSetupDialog.BringToFront()
         myPageSetupDialog.Document = PrintDocument1
         myPageSetupDialog.ShowDialog()
+        myPageSetupDialog.Dispose()
 
     End Sub
 

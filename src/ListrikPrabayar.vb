@@ -25,7 +25,7 @@ Public Class ListrikPrabayar
 
 #Region "Button Click"
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If tbNoPelanggan.Text.Length = 0 Or Not IsNumeric(tbNoPelanggan.Text) Then
+        If tbNoPelanggan.Text.Length = 0 Or Not tbNoPelanggan.Text.All(AddressOf Char.IsDigit) Then
             MsgBox("Nomor pelanggan tidak valid.", MsgBoxStyle.Exclamation, "Kesalahan")
             tbNoPelanggan.Focus()
             Exit Sub

@@ -16,8 +16,8 @@ Public Class PulsaElektrik
         End If
     End Sub
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' A phone number must be 10 to 12 numeric characters, as for game vouchers.
-        If tbNoPelanggan.Text.Length < 10 Or tbNoPelanggan.Text.Length > 12 Or Not IsNumeric(tbNoPelanggan.Text) Then
+        ' A phone number must be 10 to 12 digits, as for game vouchers.
+        If tbNoPelanggan.Text.Length < 10 Or tbNoPelanggan.Text.Length > 12 Or Not tbNoPelanggan.Text.All(AddressOf Char.IsDigit) Then
             MsgBox("Nomor pelanggan tidak valid.", MsgBoxStyle.Exclamation, "Kesalahan")
             tbNoPelanggan.Focus()
             Exit Sub

@@ -4,7 +4,7 @@ Public Class Tagihan_Rekening
     ''' tab of FrmTrxPulsaElektrik, where it is paid.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If tbNoPelanggan.Text.Length = 0 Or Not IsNumeric(tbNoPelanggan.Text) Then
+        If tbNoPelanggan.Text.Length = 0 Or Not tbNoPelanggan.Text.All(AddressOf Char.IsDigit) Then
             MsgBox("Nomor pelanggan tidak valid.", MsgBoxStyle.Exclamation, "Kesalahan")
             tbNoPelanggan.Focus()
             Exit Sub

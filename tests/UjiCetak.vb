@@ -138,6 +138,7 @@ Public Class UjiCetak
                Forms.Kertas_Formulir.OK_Button.PerformClick()
            End Sub)
         Assert.False(Ui(Function() Forms.Kertas_Formulir.Visible))
+        Assert.False(BatalSaatAplikasiKeluar(Function() Forms.Kertas_Formulir))
         Ui(Sub() LanneMex.My.MySettings.Default.Reload())
         Assert.Equal({"2", huruf, "True"}, Ui(Function() {CStr(LanneMex.My.MySettings.Default.KertasStruk), LanneMex.My.MySettings.Default.CustFont, CStr(LanneMex.My.MySettings.Default.ShowPrintPreview)}))
         Assert.Equal(LanneMex.FPEMod.UkuranKertas.A4_Dibagi_2, CType(Ui(Function() LanneMex.My.MySettings.Default.KertasStruk), LanneMex.FPEMod.UkuranKertas))
