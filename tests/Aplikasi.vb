@@ -55,12 +55,22 @@ Friend Module Bantu
         End Get
     End Property
 
+    ''' <summary>
+    ''' Runs on the program's thread and returns its result; a thread that does not answer
+    ''' within a minute fails the test instead of holding up the whole run.
+    ''' </summary>
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
-        Return CType(Aplikasi.FEP.Invoke(f), T)
+        If Not Aplikasi.FEP.InvokeRequired Then Return f()
+        Dim hasil As IAsyncResult = Aplikasi.FEP.BeginInvoke(f)
+        If Not hasil.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("the program's thread did not answer")
+        Return CType(Aplikasi.FEP.EndInvoke(hasil), T)
     End Function
 
     Public Sub Ui(ByVal a As Action)
-        Aplikasi.FEP.Invoke(a)
+        Ui(Function()
+               a()
+               Return True
+           End Function)
     End Sub
 
     Public Sub Klik(ByVal a As Action)

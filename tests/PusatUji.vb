@@ -35,7 +35,12 @@ Friend Module PusatUji
         If Not Sambungan.ContainsKey(dari) Then
             Dim jid As New Jid(dari)
             Dim siap As New ManualResetEvent(False)
+            ' Made outside the test thread's synchronization context, so that its events arrive on
+            ' its own reading thread while this thread waits.
+            Dim konteks As SynchronizationContext = SynchronizationContext.Current
+            SynchronizationContext.SetSynchronizationContext(Nothing)
             Dim k As New XmppClientConnection(jid.Server) With {.ConnectServer = "localhost", .Resource = "uji"}
+            SynchronizationContext.SetSynchronizationContext(konteks)
             AddHandler k.OnXmppConnectionStateChanged, Sub(s, keadaan)
                                                            If keadaan = XmppConnectionState.SessionStarted Then siap.Set()
                                                        End Sub
