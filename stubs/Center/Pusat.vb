@@ -107,7 +107,7 @@ Module Pusat
     End Sub
 
     ''' <summary>
-    ''' Answers one command of an outlet with the replies the program parses (FEP.3.vb), each
+    ''' Answers one command of an outlet with the replies the program parses (FEP.Balasan.vb), each
     ''' framed as Chr(1) "FEP" Chr(3) code, then Chr(2) name Chr(3) value per field, then Chr(1).
     ''' </summary>
     Function Layani(ByVal akun As Akun, ByVal perintah As String) As List(Of String)
