@@ -420,11 +420,11 @@ Partial Public Class FEP
                                 Case "TglWkt"
                                     TglWkt = Parameter(1)
                                     Dim WaktuTrx As DateTime = DateTime.ParseExact(TglWkt, "dd/MM/yy HH:mm:ss", Nothing)
-                                    ' The bounds come from _BatasBawahTanggalGridTransaksi and
-                                    ' _BatasAtasTanggalGridTransaksi; the lower one is inclusive
+                                    ' The bounds come from BatasBawahTanggalGridTransaksi and
+                                    ' BatasAtasTanggalGridTransaksi; the lower one is inclusive
                                     ' and the upper one exclusive. This case has no Try, so a
                                     ' TglWkt of another shape throws out of the handler.
-                                    If DateTime.Compare(WaktuTrx, _BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, _BatasAtasTanggalGridTransaksi) >= 0 Then
+                                    If DateTime.Compare(WaktuTrx, BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, BatasAtasTanggalGridTransaksi) >= 0 Then
                                         Exit Sub
                                     End If
                                 Case "KodeProduk"
@@ -480,10 +480,9 @@ Partial Public Class FEP
                         ' columns for each product type.
                         If KodeProdukTerdaftarDalamProdukPulsaElektrik(KodeProduk) Then
                             ItemTrx.SubItems.Add(VSN)
-                            ' CChar keeps only the first character of its argument. The entry is
-                            ' therefore split on "(" alone, and KodeProduk plays no part. For an
-                            ' entry "N (K) [M/J]" the result is "N ", with its trailing space.
-                            ItemTrx.SubItems.Add(ListProdukPulsaReguler(GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                            ' The name is the entry's text before "(": for an entry "N (K) [M/J]"
+                            ' it is "N ", with its trailing space.
+                            ItemTrx.SubItems.Add(ListProdukPulsaReguler(GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(KodeProduk)).Split("("c)(0))
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
@@ -501,7 +500,7 @@ Partial Public Class FEP
                             RaiseEvent AddTransactionListItem(Me, ItemTrx, True)
                         ElseIf KodeProdukTerdaftarDalamProdukPaketDataDanBlackBerry(KodeProduk) Then
                             ItemTrx.SubItems.Add(VSN)
-                            ItemTrx.SubItems.Add(ListProdukPaketInternetBlackBerry(GetIndeksKodeProdukTerdaftarDalamPaketDataDanBlackBerry(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                            ItemTrx.SubItems.Add(ListProdukPaketInternetBlackBerry(GetIndeksKodeProdukTerdaftarDalamPaketDataDanBlackBerry(KodeProduk)).Split("("c)(0))
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
@@ -763,7 +762,7 @@ Partial Public Class FEP
                                 Case "TglWkt"
                                     TglWkt = Parameter(1)
                                     Dim WaktuTrx As DateTime = DateTime.ParseExact(TglWkt, "dd/MM/yy HH:mm:ss", Nothing)
-                                    If DateTime.Compare(WaktuTrx, _BatasBawahTanggalGridTransfer) < 0 Or DateTime.Compare(WaktuTrx, _BatasAtasTanggalGridTransfer) >= 0 Then
+                                    If DateTime.Compare(WaktuTrx, BatasBawahTanggalGridTransfer) < 0 Or DateTime.Compare(WaktuTrx, BatasAtasTanggalGridTransfer) >= 0 Then
                                         Exit Sub
                                     End If
                                 Case "Counter"
@@ -864,7 +863,7 @@ Partial Public Class FEP
                                 Case "TglWkt"
                                     TglWkt = Parameter(1)
                                     Dim WaktuTrx As DateTime = DateTime.ParseExact(TglWkt, "dd/MM/yy HH:mm:ss", Nothing)
-                                    If DateTime.Compare(WaktuTrx, _BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, _BatasAtasTanggalGridTransaksi) >= 0 Then
+                                    If DateTime.Compare(WaktuTrx, BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, BatasAtasTanggalGridTransaksi) >= 0 Then
                                         Exit Sub
                                     End If
                                 Case "KodeProduk"
@@ -911,7 +910,7 @@ Partial Public Class FEP
                         ItemTrx.SubItems.Add(Status)
                         If KodeProdukTerdaftarDalamProdukPulsaElektrik(KodeProduk) Then
                             ItemTrx.SubItems.Add(VSN)
-                            ItemTrx.SubItems.Add(ListProdukPulsaReguler(GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                            ItemTrx.SubItems.Add(ListProdukPulsaReguler(GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(KodeProduk)).Split("("c)(0))
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
@@ -920,7 +919,7 @@ Partial Public Class FEP
                             ItemTrx.SubItems.Add(ListProdukPulsaReguler(GetIndeksKodeProdukTerdaftarDalamPulsaElektrik(KodeProduk)).Split("["c)(1).Split("/"c)(1).Replace("]", ""))
                         ElseIf KodeProdukTerdaftarDalamProdukPaketDataDanBlackBerry(KodeProduk) Then
                             ItemTrx.SubItems.Add(VSN)
-                            ItemTrx.SubItems.Add(ListProdukPaketInternetBlackBerry(GetIndeksKodeProdukTerdaftarDalamPaketDataDanBlackBerry(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                            ItemTrx.SubItems.Add(ListProdukPaketInternetBlackBerry(GetIndeksKodeProdukTerdaftarDalamPaketDataDanBlackBerry(KodeProduk)).Split("("c)(0))
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
                             ItemTrx.SubItems.Add("-")
@@ -965,7 +964,7 @@ Partial Public Class FEP
                             End If
                         ElseIf KodeProdukTerdaftarDalamProdukVoucherGame(KodeProduk) Then
                             ItemTrx.SubItems.Add(VSN)
-                            ItemTrx.SubItems.Add(ListProdukVoucherGame(GetIndeksKodeProdukTerdaftarDalamVoucherGame(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                            ItemTrx.SubItems.Add(ListProdukVoucherGame(GetIndeksKodeProdukTerdaftarDalamVoucherGame(KodeProduk)).Split("("c)(0))
                             ' An empty code, user name or password shows "-", so each voucher
                             ' column holds a value.
                             If KodeVoucherFisik <> "" Then
@@ -1086,7 +1085,7 @@ Partial Public Class FEP
                                     Case "TglWkt"
                                         TglWkt = Parameter(1)
                                         Dim WaktuTrx As DateTime = DateTime.ParseExact(TglWkt, "dd/MM/yy HH:mm:ss", Nothing)
-                                        If DateTime.Compare(WaktuTrx, _BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, _BatasAtasTanggalGridTransaksi) >= 0 Then
+                                        If DateTime.Compare(WaktuTrx, BatasBawahTanggalGridTransaksi) < 0 Or DateTime.Compare(WaktuTrx, BatasAtasTanggalGridTransaksi) >= 0 Then
                                             Exit Sub
                                         End If
                                 End Select
@@ -1186,7 +1185,7 @@ Partial Public Class FEP
                         ItemTrx.SubItems.Add(NoPonsel)
                         ItemTrx.SubItems.Add("Sukses")
                         ItemTrx.SubItems.Add(VSN)
-                        ItemTrx.SubItems.Add(ListProdukVoucherGame(GetIndeksKodeProdukTerdaftarDalamVoucherGame(KodeProduk)).Split(CChar("(" + KodeProduk))(0))
+                        ItemTrx.SubItems.Add(ListProdukVoucherGame(GetIndeksKodeProdukTerdaftarDalamVoucherGame(KodeProduk)).Split("("c)(0))
                         ItemTrx.SubItems.Add(KodeVoucher)
                         ItemTrx.SubItems.Add("-")
                         ItemTrx.SubItems.Add("-")
@@ -1424,7 +1423,7 @@ Partial Public Class FEP
                                 Case "TglWkt"
                                     TglWkt = Parameter(1)
                                     Dim WaktuTrx As DateTime = DateTime.ParseExact(TglWkt, "dd/MM/yy HH:mm:ss", Nothing)
-                                    If DateTime.Compare(WaktuTrx, _BatasBawahTanggalGridTransfer) < 0 Or DateTime.Compare(WaktuTrx, _BatasAtasTanggalGridTransfer) >= 0 Then
+                                    If DateTime.Compare(WaktuTrx, BatasBawahTanggalGridTransfer) < 0 Or DateTime.Compare(WaktuTrx, BatasAtasTanggalGridTransfer) >= 0 Then
                                         Exit Sub
                                     End If
                                 Case "Counter"
