@@ -31,14 +31,14 @@ Partial Public Class FEP
         ' Only messages from the central server's bare JID are handled; all others are ignored.
         If msg.From.Bare = Center.Bare Then
             ' A message without a body, such as a chat-state notification, reads as empty text.
-            Dim tmp1 As String = If(msg.Body, "")
+            Dim Pesan As String = If(msg.Body, "")
             ' Tabs become Chr(1), line feeds Chr(2) and Chr(255) Chr(3), so a tab followed by
             ' "FEP" is the command delimiter used by the split below.
-            tmp1 = tmp1.Replace(Chr(Keys.Tab), Chr(1)).Replace(Chr(Keys.Tab), Chr(1)).Replace(Chr(Keys.LineFeed), Chr(2)).Replace(Chr(Keys.LineFeed), Chr(2)).Replace(Chr(255), Chr(3)).Replace(Chr(255), Chr(3))
+            Pesan = Pesan.Replace(vbTab, Chr(1)).Replace(vbLf, Chr(2)).Replace(Chr(255), Chr(3))
             ' A body holding several commands yields one piece each; the empty piece before the
             ' first delimiter is skipped below.
-            Dim tmpspl1() As String = Split(tmp1, Chr(1) & "FEP", , CompareMethod.Binary)
-            For Each part As String In tmpspl1
+            Dim BagianPesan() As String = Split(Pesan, Chr(1) & "FEP", , CompareMethod.Binary)
+            For Each part As String In BagianPesan
                 If part.Length > 0 Then
                     ' Split drops the delimiter, so it is put back to give every piece the same
                     ' Chr(1) & "FEP" prefix.

@@ -87,7 +87,7 @@ Public Class FrmTrxPulsaElektrik
                 ' replaced by the culture's date separator, and "yyy" prints at least three year
                 ' digits. So 5 March 2024 becomes "05/03/2024", or "05-03-2024" under a culture
                 ' that uses "-". Nothing is sent when the chosen connection object is Nothing.
-                DirectCast(FEP.XMPP_, XmppConnection).Send(New agsXMPP.protocol.client.Message(FEP.Center, "FEP.QTRX." & Format(DateTimePicker1.Value, "dd/MM/yyy") & "." & PINTrx))
+                FEP.XMPP_.Send(New agsXMPP.protocol.client.Message(FEP.Center, "FEP.QTRX." & Format(DateTimePicker1.Value, "dd/MM/yyy") & "." & PINTrx))
             End If
         Else
             If Not FEP.YMSG_ Is Nothing Then
@@ -814,7 +814,7 @@ Public Class FrmTrxPulsaElektrik
                             ' Payments go out over the connection that My.Settings.KoneksiXMPP
                             ' picks, as every other request does.
                             If My.Settings.KoneksiXMPP Then
-                                DirectCast(FEP.XMPP_, XmppConnection).Send(New agsXMPP.protocol.client.Message(FEP.Center, s))
+                                FEP.XMPP_.Send(New agsXMPP.protocol.client.Message(FEP.Center, s))
                             Else
                                 FEP.YMSG_.SendYahooMessage(FEP.YMSG_.YmsgID, ServerYMID(0), "Server", "Pembayaran", s)
                             End If
