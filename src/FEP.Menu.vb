@@ -18,8 +18,7 @@ Partial Public Class FEP
     Public Delegate Sub UpdateProdukVoucherGameEventHandler(ByVal Frm As FEP)
 
     Private Sub PembayaranToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PembayaranToolStripMenuItem.Click
-        ' Index 3 must exist in the combo's items, or this assignment throws.
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 3
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = FrmHargaJualFee.ProdukType.Pembayaran
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.Pembayaran
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
@@ -37,11 +36,9 @@ Partial Public Class FEP
             KoneksiYMSG.Show()
             KoneksiYMSG.BringToFront()
         Else
-            ' AbortRetryIgnore Or OkCancel is 2 Or 1 = 3, which is YesNoCancel. Question Or
-            ' Critical is 32 Or 16 = 48, which is Exclamation. That is why the dialog can return
-            ' Yes. Only Yes stops the connection, and the settings form is not opened in the same
+            ' Only Yes stops the connection, and the settings form is not opened in the same
             ' click.
-            If MsgBox("Anda harus stop koneksi terlebih dahulu. Stop koneksi?", MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel) = MsgBoxResult.Yes Then
+            If MsgBox("Anda harus stop koneksi terlebih dahulu. Stop koneksi?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation) = MsgBoxResult.Yes Then
                 TSStart_Click(sender, e)
             Else
                 Exit Sub
@@ -54,7 +51,7 @@ Partial Public Class FEP
             KoneksiXMPP.Show()
             KoneksiXMPP.BringToFront()
         Else
-            If MsgBox("Anda harus stop koneksi terlebih dahulu. Stop koneksi?", MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel) = MsgBoxResult.Yes Then
+            If MsgBox("Anda harus stop koneksi terlebih dahulu. Stop koneksi?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation) = MsgBoxResult.Yes Then
                 TSStart_Click(sender, e)
             Else
                 Exit Sub

@@ -404,9 +404,8 @@ Partial Public Class FEP
     End Sub
 
      Private Sub PulsaElektrikToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PulsaElektrikToolStripMenuItem.Click
-        ' The index selects an entry in cbJenisProduk by position, so it must follow the order of
-        ' that combo's items: 0 Pulsa Elektrik, 2 Token PLN, 3 Pembayaran Online, 4 Voucher Game.
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 0
+        ' ProdukType follows the order of cbJenisProduk's items, so its value selects the entry.
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PulsaElektrik
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
@@ -451,14 +450,14 @@ Partial Public Class FEP
     End Sub
 
      Private Sub PLNPrabayarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PLNPrabayarToolStripMenuItem.Click
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 2
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = FrmHargaJualFee.ProdukType.PLNPrabayar
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.PLNPrabayar
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
     End Sub
 
      Private Sub VoucherGameOnlineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VoucherGameOnlineToolStripMenuItem.Click
-        FrmHargaJualFee.cbJenisProduk.SelectedIndex = 4
+        FrmHargaJualFee.cbJenisProduk.SelectedIndex = FrmHargaJualFee.ProdukType.VoucherGame
         FrmHargaJualFee.Produk = FrmHargaJualFee.ProdukType.VoucherGame
         FrmHargaJualFee.Show()
         FrmHargaJualFee.BringToFront()
