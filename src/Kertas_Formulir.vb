@@ -82,26 +82,14 @@ Public Class Kertas_Formulir
         ' first. Each line spans 0 to 21 cm at a multiple of CurrFormulir.Tinggi; with Tinggi 390
         ' the lines fall at 390, 780 and 1170.
         Select Case My.Settings.KertasStruk
-            Case 2
+            Case UkuranKertas.A4_Dibagi_2
                 x1 = CMtoHundrethOfInch(0)
                 x2 = CMtoHundrethOfInch(21)
                 y2 = CurrFormulir.Tinggi
                 e.Graphics.DrawLine(myPen, x1, y2, x2, y2)
-            Case 1
-                Dim y1Half As Single
-                Dim y2Half As Single
-                x1 = CMtoHundrethOfInch(0)
-                x2 = CMtoHundrethOfInch(21)
-                y1Half = CurrFormulir.Tinggi
-                e.Graphics.DrawLine(myPen, x1, y1Half, x2, y1Half)
-                x1 = CMtoHundrethOfInch(0)
-                x2 = CMtoHundrethOfInch(21)
-                y2Half = CurrFormulir.Tinggi * 2
-                e.Graphics.DrawLine(myPen, x1, y2Half, x2, y2Half)
-            Case 0
+            Case UkuranKertas.A4_Dibagi_3
                 Dim y1Third As Single
                 Dim y2Third As Single
-                Dim y3Third As Single
                 x1 = CMtoHundrethOfInch(0)
                 x2 = CMtoHundrethOfInch(21)
                 y1Third = CurrFormulir.Tinggi
@@ -110,12 +98,24 @@ Public Class Kertas_Formulir
                 x2 = CMtoHundrethOfInch(21)
                 y2Third = CurrFormulir.Tinggi * 2
                 e.Graphics.DrawLine(myPen, x1, y2Third, x2, y2Third)
+            Case UkuranKertas.A4_Dibagi_4
+                Dim y1Fourth As Single
+                Dim y2Fourth As Single
+                Dim y3Fourth As Single
                 x1 = CMtoHundrethOfInch(0)
                 x2 = CMtoHundrethOfInch(21)
-                y3Third = CurrFormulir.Tinggi * 3
-                e.Graphics.DrawLine(myPen, x1, y3Third, x2, y3Third)
+                y1Fourth = CurrFormulir.Tinggi
+                e.Graphics.DrawLine(myPen, x1, y1Fourth, x2, y1Fourth)
+                x1 = CMtoHundrethOfInch(0)
+                x2 = CMtoHundrethOfInch(21)
+                y2Fourth = CurrFormulir.Tinggi * 2
+                e.Graphics.DrawLine(myPen, x1, y2Fourth, x2, y2Fourth)
+                x1 = CMtoHundrethOfInch(0)
+                x2 = CMtoHundrethOfInch(21)
+                y3Fourth = CurrFormulir.Tinggi * 3
+                e.Graphics.DrawLine(myPen, x1, y3Fourth, x2, y3Fourth)
 
-            Case 3
+            Case UkuranKertas.Thermal_58mm
                 Dim y1Fourth As Single
                 Dim y2Fourth As Single
                 Dim y3Fourth As Single
@@ -140,7 +140,7 @@ Public Class Kertas_Formulir
         myPen.Dispose()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbRangkap.TextChanged
+    Private Sub tbRangkap_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbRangkap.TextChanged
         ' Runs on every keystroke, so clearing the box to retype also shows the message. Only a
         ' whole number of copies that fits a Short passes.
         If Short.TryParse(tbRangkap.Text, Globalization.NumberStyles.None, Nothing, Nothing) Then
