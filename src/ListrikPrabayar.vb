@@ -4,7 +4,7 @@ Public Class ListrikPrabayar
     Private WithEvents FEP_ As FEP = FEP
 
     Public Delegate Sub UpdateCBProdukCallBack()
-    Private Sub FEP_test(ByVal Fep As FEP) Handles FEP_.UpdateProdukTokenPLN
+    Private Sub FEP_UpdateProdukTokenPLN(ByVal Fep As FEP) Handles FEP_.UpdateProdukTokenPLN
         UpdateCBProduk()
     End Sub
 

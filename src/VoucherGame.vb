@@ -1,7 +1,7 @@
 Public Class VoucherGame
     Private WithEvents FEP_ As FEP = My.Forms.FEP
     Delegate Sub UpdateCBProdukCallBack()
-    Private Sub FEP_test(ByVal Fep As FEP) Handles FEP_.UpdateProdukVoucherGame
+    Private Sub FEP_UpdateProdukVoucherGame(ByVal Fep As FEP) Handles FEP_.UpdateProdukVoucherGame
         UpdateCBProduk()
     End Sub
     Private Sub UpdateCBProduk()
@@ -60,7 +60,7 @@ Public Class VoucherGame
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
-    Private Sub TokenListrik_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub VoucherGame_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         cbCounter.SelectedIndex = 0
         tbNoPelanggan.Select()
     End Sub
