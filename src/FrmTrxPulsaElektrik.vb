@@ -186,16 +186,15 @@ Public Class FrmTrxPulsaElektrik
         ' because SelectedItems(0) throws on an empty selection.
         lstItem = LVTrxPulsaElektrik.SelectedItems(0)
 
-        Dim tipe, noPelanggan, produk, ref, status, namaRekening, noTrx, periodebill, volume, tarif, tagihan, biayaAdmin, totalBayar As String
+        Dim tipe, noPelanggan, produk, ref, status, namaRekening, tglByr, periodebill, volume, tarif, tagihan, biayaAdmin, totalBayar As String
         tipe = UCase(lstItem.SubItems(2).Text)
         produk = UCase(lstItem.SubItems(3).Text)
         status = UCase(lstItem.SubItems(5).Text)
         ref = UCase(lstItem.SubItems(6).Text)
         noPelanggan = UCase(lstItem.SubItems(4).Text)
         namaRekening = UCase(lstItem.SubItems(7).Text)
-        ' SubItems(1) is the Tgl/Wkt column (column 0 is No. Trx), so noTrx and the <TglByr>
-        ' placeholder carry the date/time text.
-        noTrx = UCase(lstItem.SubItems(1).Text)
+        ' SubItems(1) is the Tgl/Wkt column; column 0 is No. Trx.
+        tglByr = UCase(lstItem.SubItems(1).Text)
         periodebill = UCase(lstItem.SubItems(8).Text)
         volume = UCase(lstItem.SubItems(9).Text)
         tarif = UCase(lstItem.SubItems(10).Text)
@@ -230,7 +229,7 @@ Public Class FrmTrxPulsaElektrik
                             For i As Integer = 0 To strTmp.Length - 1
                                 strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                 strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                 strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                 strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                 strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -258,7 +257,7 @@ Public Class FrmTrxPulsaElektrik
                             For i As Integer = 0 To strTmp.Length - 1
                                 strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                 strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                 strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                 strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                 strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -281,7 +280,7 @@ Public Class FrmTrxPulsaElektrik
                             For i As Integer = 0 To strTmp.Length - 1
                                 strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                 strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                 strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                 strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                 strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -304,7 +303,7 @@ Public Class FrmTrxPulsaElektrik
                             For i As Integer = 0 To strTmp.Length - 1
                                 strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                 strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                 strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                 strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                 strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -347,7 +346,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -368,7 +367,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -386,7 +385,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -404,7 +403,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -423,7 +422,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -441,7 +440,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -459,7 +458,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -477,7 +476,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -495,7 +494,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -513,7 +512,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -531,7 +530,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -549,7 +548,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -567,7 +566,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
@@ -585,7 +584,7 @@ Public Class FrmTrxPulsaElektrik
                                 For i As Integer = 0 To strTmp.Length - 1
                                     strTmp(i) = Replace(strTmp(i), "<NamaUsaha>", NamaUsaha)
                                     strTmp(i) = Replace(strTmp(i), "<IDPelanggan>", noPelanggan)
-                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", noTrx)
+                                    strTmp(i) = Replace(strTmp(i), "<TglByr>", tglByr)
                                     strTmp(i) = Replace(strTmp(i), "<Periode>", periodebill)
                                     strTmp(i) = Replace(strTmp(i), "<NamaRekening>", namaRekening)
                                     strTmp(i) = Replace(strTmp(i), "<Volume>", volume)
