@@ -42,7 +42,7 @@ Partial Class FEP
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.btnTranfer = New System.Windows.Forms.Button()
         Me.btnPaketData = New System.Windows.Forms.Button()
-        Me.Button4 = New System.Windows.Forms.Button()
+        Me.btnTagihanRekening = New System.Windows.Forms.Button()
         Me.btnVoucherGame = New System.Windows.Forms.Button()
         Me.btnListrikPrabayar = New System.Windows.Forms.Button()
         Me.btnPulsaElektrik = New System.Windows.Forms.Button()
@@ -267,7 +267,7 @@ Partial Class FEP
         '
         Me.TabPage1.Controls.Add(Me.btnTranfer)
         Me.TabPage1.Controls.Add(Me.btnPaketData)
-        Me.TabPage1.Controls.Add(Me.Button4)
+        Me.TabPage1.Controls.Add(Me.btnTagihanRekening)
         Me.TabPage1.Controls.Add(Me.btnVoucherGame)
         Me.TabPage1.Controls.Add(Me.btnListrikPrabayar)
         Me.TabPage1.Controls.Add(Me.btnPulsaElektrik)
@@ -297,14 +297,14 @@ Partial Class FEP
         Me.btnPaketData.Text = "Paket Data Internet dan BlackBerry"
         Me.btnPaketData.UseVisualStyleBackColor = True
         '
-        'Button4
+        'btnTagihanRekening
         '
-        Me.Button4.Location = New System.Drawing.Point(11, 240)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(156, 51)
-        Me.Button4.TabIndex = 4
-        Me.Button4.Text = "Tagihan Rekening"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.btnTagihanRekening.Location = New System.Drawing.Point(11, 240)
+        Me.btnTagihanRekening.Name = "btnTagihanRekening"
+        Me.btnTagihanRekening.Size = New System.Drawing.Size(156, 51)
+        Me.btnTagihanRekening.TabIndex = 4
+        Me.btnTagihanRekening.Text = "Tagihan Rekening"
+        Me.btnTagihanRekening.UseVisualStyleBackColor = True
         '
         'btnVoucherGame
         '

@@ -42,7 +42,7 @@ Partial Public Class FEP
     Friend WithEvents TabTransaksi As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents btnPaketData As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents btnTagihanRekening As System.Windows.Forms.Button
     Friend WithEvents btnVoucherGame As System.Windows.Forms.Button
     Friend WithEvents btnListrikPrabayar As System.Windows.Forms.Button
     Friend WithEvents btnPulsaElektrik As System.Windows.Forms.Button

@@ -84,7 +84,7 @@ Public Class UjiCetak
         AturKertas(1, False)
         Ui(Sub()
                Forms.FrmTrxPulsaElektrik.btnClear.PerformClick()
-               Aplikasi.FEP.Button4.PerformClick()
+               Aplikasi.FEP.btnTagihanRekening.PerformClick()
                Forms.Tagihan_Rekening.tbNoPelanggan.Text = "538711223355"
                PilihProduk(Forms.Tagihan_Rekening.cbProduk, "PLN")
                Forms.Tagihan_Rekening.OK_Button.PerformClick()

@@ -2,7 +2,7 @@
 Public Class UjiTagihan
     Private Sub CekTagihan(ByVal kode As String, ByVal id As String)
         Ui(Sub()
-               Aplikasi.FEP.Button4.PerformClick()
+               Aplikasi.FEP.btnTagihanRekening.PerformClick()
                Forms.Tagihan_Rekening.tbNoPelanggan.Text = id
                PilihProduk(Forms.Tagihan_Rekening.cbProduk, kode)
                Forms.Tagihan_Rekening.OK_Button.PerformClick()

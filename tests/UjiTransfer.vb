@@ -115,7 +115,7 @@ Public Class UjiLewatYMSG
             Tunggu(Function() Forms.FrmTransfer.LVTrxTransfer.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems(2).Text = "T2" AndAlso i.SubItems(3).Text = "2,000"), "the transfer over YMSG")
             Ui(Sub()
                    Forms.FrmTrxPulsaElektrik.btnClear.PerformClick()
-                   Aplikasi.FEP.Button4.PerformClick()
+                   Aplikasi.FEP.btnTagihanRekening.PerformClick()
                    Forms.Tagihan_Rekening.tbNoPelanggan.Text = "8888801234567890"
                    PilihProduk(Forms.Tagihan_Rekening.cbProduk, "BPJSKS")
                    Forms.Tagihan_Rekening.OK_Button.PerformClick()
