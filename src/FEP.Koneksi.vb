@@ -237,7 +237,6 @@ Partial Public Class FEP
         If XMPP_ IsNot Nothing Then XMPP_.Close()
 
         KoneksiYMSG.Enabled = True
-        KoneksiYMSG.Enabled = True
         StatusBarClientOffline()
         StatusBarServerOffline()
 

@@ -98,17 +98,14 @@ Partial Public Class FEP
     ''' throws here.
     ''' </summary>
     Function MarqueeLeft(ByVal Text As String) 'Membuat efek runing teks
-        Dim TextTemp As String = Text.Remove(0, 1)
-        Dim CharTemp As String = Text.Chars(0)
-        MarqueeLeft = TextTemp & CharTemp
+        Return Text.Remove(0, 1) & Text.Chars(0)
     End Function
 
     Private Sub TimerRunningText_Tick(sender As System.Object, e As System.EventArgs) Handles TimerRunningText.Tick
         ' teksRunning must be non-empty before the timer first ticks.
         teksRunning = MarqueeLeft(teksRunning)
         ' Shows at most 1000 characters. Shorter text is shown whole.
-        Dim SubString As String = Strings.Left(teksRunning, 1000)
-        tbRunningText.Text = SubString
+        tbRunningText.Text = Strings.Left(teksRunning, 1000)
     End Sub
 
     Private Sub tbRunningText_MouseHover(sender As System.Object, e As System.EventArgs) Handles tbRunningText.MouseHover

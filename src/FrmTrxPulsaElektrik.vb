@@ -629,9 +629,7 @@ Public Class FrmTrxPulsaElektrik
     ''' throws, because Text(0) does not exist.
     ''' </summary>
     Public Function MarqueeLeft(ByVal Text As String)
-        Dim TeksAwal As String = Text.Remove(0, 1)
-        Dim TeksAkhir As String = Text(0)
-        Return TeksAwal + TeksAkhir
+        Return Text.Remove(0, 1) + Text(0)
     End Function
 
     Private WithEvents WhttpInfo As WinHttpRequest = New WinHttpRequestClass
