@@ -25,7 +25,7 @@ Public Class FrmHargaJualFee
         ''tampilkan daftar harga berdasarkan jenis produk
         Select Case Me.cbJenisProduk.SelectedIndex
 
-            Case 0 'pulsa elektrik
+            Case ProdukType.PulsaElektrik
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
                 ' JENIS codes per category: 0 is airtime, 4/5/6 are data packages, 1 is tokens,
@@ -51,7 +51,7 @@ Public Class FrmHargaJualFee
                 Next
 
 
-            Case 1 'paket data dan Blackberry
+            Case ProdukType.PaketDataDanBlackBerry
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
                 Dim rows As DataRow() = FEP.TableProduk.Select("JENIS=4 OR JENIS=5 OR JENIS=6")
@@ -70,7 +70,7 @@ Public Class FrmHargaJualFee
                     index += 1
                 Next
 
-            Case 2 'Token PLN
+            Case ProdukType.PLNPrabayar
                 Me.LVHarga.Items.Clear()
                 ' The menu that opens the form selects Token PLN before Show, so
                 ' cbJenisProduk_SelectedIndexChanged has added the token columns already.
@@ -97,12 +97,12 @@ Public Class FrmHargaJualFee
 
 
             ' The payment category lists no rows.
-            Case 3 'pembayaran online
+            Case ProdukType.Pembayaran
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
 
 
-            Case 4 'pulsa game
+            Case ProdukType.VoucherGame
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
                 Dim rows As DataRow() = FEP.TableProduk.Select("JENIS=2")
@@ -292,7 +292,7 @@ Public Class FrmHargaJualFee
         ''tampilkan daftar harga berdasarkan jenis produk
         Select Case Me.cbJenisProduk.SelectedIndex
 
-            Case 0 'pulsa elektrik
+            Case ProdukType.PulsaElektrik
                 ' The header is reset because the payment category renames column 3.
                 Me.LVHarga.Columns(3).Text = "Harga Jual"
                 Me.LVHarga.Items.Clear()
@@ -314,7 +314,7 @@ Public Class FrmHargaJualFee
                 Next
 
 
-            Case 1 'paket data dan Blackberry
+            Case ProdukType.PaketDataDanBlackBerry
                 Me.LVHarga.Columns(3).Text = "Harga Jual"
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
@@ -334,7 +334,7 @@ Public Class FrmHargaJualFee
                     index += 1
                 Next
 
-            Case 2 'Token PLN
+            Case ProdukType.PLNPrabayar
                 Me.LVHarga.Columns(3).Text = "Harga Jual"
                 Me.LVHarga.Items.Clear()
                 TambahTabelToken()
@@ -361,13 +361,13 @@ Public Class FrmHargaJualFee
                 Next
 
 
-            Case 3 'pembayaran online
+            Case ProdukType.Pembayaran
                 ' Column 3 is renamed for payments, but no rows are listed.
                 Me.LVHarga.Columns(3).Text = "Biaya Admin"
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
 
-            Case 4 'pulsa game
+            Case ProdukType.VoucherGame
                 Me.LVHarga.Columns(3).Text = "Harga Jual"
                 Me.LVHarga.Items.Clear()
                 HapusTabelToken()
