@@ -208,7 +208,7 @@ Partial Public Class FEP
     End Try
 
   End Function
-    Public Function GetKodeProdukTerdaftarDalamProdukPaketDataDanBalckBerry(ByVal KodeProduk As String) As String
+    Public Function GetKodeProdukTerdaftarDalamProdukPaketDataDanBlackBerry(ByVal KodeProduk As String) As String
         Try
 
             For Each itemstring In ListProdukPaketInternetBlackBerry
