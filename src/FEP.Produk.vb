@@ -412,7 +412,7 @@ Partial Public Class FEP
 
     End Sub
 
-     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTagihanRekening.Click
+     Private Sub btnTagihanRekening_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTagihanRekening.Click
 
         ShowTrxGridForm()
         Tagihan_Rekening.Show()
