@@ -160,6 +160,8 @@ Public Class FrmTrxPulsaElektrik
 
         ' The setting decides between an on-screen preview and sending straight to the configured
         ' printer. Both paths apply the same page and printer settings.
+        ' A preview leaves its own controller on the document, so each print starts from a new one.
+        PrintDocument1.PrintController = New StandardPrintController
         If My.Settings.ShowPrintPreview Then
             Dim PrnPrew As New PrintPreviewDialog
 

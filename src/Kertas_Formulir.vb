@@ -189,6 +189,8 @@ Public Class Kertas_Formulir
         PrintDocument1.PrinterSettings.Copies = CShort(Val(tbRangkap.Text))
 
         myPageSetupDialog.BringToFront()
+        ' The previous preview's controller is still on the document; it would get the pages.
+        PrintDocument1.PrintController = New Printing.StandardPrintController
         myPageSetupDialog.Document = PrintDocument1
         myPageSetupDialog.ShowDialog()
         myPageSetupDialog.Dispose()

@@ -104,6 +104,21 @@ Public Class UjiCetak
         Assert.Contains("100,500", teks)
     End Sub
 
+    ''' <summary>
+    ''' Waits for the print preview to show its page, white amid the grey, and closes it.
+    ''' </summary>
+    Private Shared Sub TutupPratinjauBerhalaman(ByVal apa As String)
+        Tunggu(Function() Application.OpenForms.OfType(Of PrintPreviewDialog)().Any(), apa)
+        Tunggu(Function() Ui(Function()
+                                 Dim c As PrintPreviewControl = Application.OpenForms.OfType(Of PrintPreviewDialog)().First().PrintPreviewControl
+                                 Using b As New Bitmap(c.Width, c.Height)
+                                     c.DrawToBitmap(b, New Rectangle(Point.Empty, c.Size))
+                                     Return Enumerable.Range(0, c.Height \ 4).Any(Function(y) b.GetPixel(c.Width \ 2, y * 4).ToArgb() = Color.White.ToArgb())
+                                 End Using
+                             End Function), "a page in the preview of " & apa)
+        Ui(Sub() Application.OpenForms.OfType(Of PrintPreviewDialog)().First().Close())
+    End Sub
+
     <Fact>
     Public Sub DenganPratinjau_StrukMembukaPratinjau()
         PastikanXMPP()
@@ -120,7 +135,16 @@ Public Class UjiCetak
                  End Sub)
             Tunggu(Function() Application.OpenForms.OfType(Of PrintPreviewDialog)().Any(), "the print preview")
             Assert.Contains("STRUK PEMBELIAN VOUCHER GAME", Ui(Function() Forms.FrmTrxPulsaElektrik.TextBox1.Text))
-            Ui(Sub() Application.OpenForms.OfType(Of PrintPreviewDialog)().First().Close())
+            TutupPratinjauBerhalaman("the receipt")
+            ' The same receipt again: a second preview, then straight to the printer.
+            Klik(Sub() Forms.FrmTrxPulsaElektrik.ToolStripMenuItem1.PerformClick())
+            TutupPratinjauBerhalaman("the receipt, previewed again")
+            AturKertas(3, False)
+            Dim sebelum As String() = DaftarPDF()
+            Ui(Sub() Forms.FrmTrxPulsaElektrik.ToolStripMenuItem1.PerformClick())
+            Dim teks As String = TeksPDFBaru(sebelum)
+            Assert.Contains("VOUCHER GAME", teks)
+            Assert.Contains(nomor, teks)
         Finally
             AturKertas(0, False)
         End Try
@@ -196,9 +220,8 @@ Public Class UjiCetak
                      Forms.Kertas_Formulir.cbKertasStruk.SelectedIndex = k
                      Forms.Kertas_Formulir.btnGariBantu.PerformClick()
                  End Sub)
-            Tunggu(Function() Application.OpenForms.OfType(Of PrintPreviewDialog)().Any(), "the guide lines")
+            TutupPratinjauBerhalaman("the guide lines on paper " & k)
             Assert.Equal(k, Ui(Function() LanneMex.My.MySettings.Default.KertasStruk))
-            Ui(Sub() Application.OpenForms.OfType(Of PrintPreviewDialog)().First().Close())
         Next
         Ui(Sub() Forms.Kertas_Formulir.Cancel_Button.PerformClick())
         AturKertas(0, False)
